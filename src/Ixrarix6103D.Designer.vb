@@ -70,6 +70,5 @@ Partial Class Ixrarix6103D
     Friend WithEvents Label47 As System.Windows.Forms.Label
     Friend WithEvents Button10 As System.Windows.Forms.Button
     Friend WithEvents Button11 As System.Windows.Forms.Button
-    Private WithEvents SupervisorTimer As System.Windows.Forms.Timer
 
 End Class

@@ -17,7 +17,7 @@ Friend Class Ixrarix6105S
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        SetDeviceError(DeviceErrorBits.DeviceNotInitialized)
+        SetDeviceError(eDeviceErrorBits.DeviceNotInitialized)
 
         ' Both panels sit at the origin, and the control is resized to whichever panel is shown.
         Panel1.Location = New Point(0, 0)
@@ -32,6 +32,17 @@ Friend Class Ixrarix6105S
 
         UpdateAsyncWorker = New System.ComponentModel.BackgroundWorker
     End Sub
+    ''' <summary>
+    ''' Error bits of this device; the values match eDeviceError of the 6105D.
+    ''' </summary>
+    Private Enum eDeviceErrorBits As UInteger
+        FuDrvE = &H100
+        DeviceNotInitialized = &H200
+        ProcessSupervision = &H400
+        UnhandledException = &H1000
+        DeviceError = &H8000
+    End Enum
+
     Public Enum eOperatorRequest
         ContinueMove
         DoNotMove
@@ -264,7 +275,7 @@ Friend Class Ixrarix6105S
                 Exit Try
             End If
 
-            If ErrorCode > 0 Then mErrorBits = mErrorBits Or DeviceErrorBits.FuDrvE
+            If ErrorCode > 0 Then mErrorBits = mErrorBits Or eDeviceErrorBits.FuDrvE
 
             ' The destination starts at the current position, matching the set-point reported to
             ' the host.
@@ -273,9 +284,9 @@ Friend Class Ixrarix6105S
 
             MustUpdateGuiAfterInitialize = True
             Me.Invalidate()
-            ClearDeviceError(DeviceErrorBits.DeviceNotInitialized)
+            ClearDeviceError(eDeviceErrorBits.DeviceNotInitialized)
         Catch ex As Exception
-            SetDeviceError(DeviceErrorBits.UnhandledException)
+            SetDeviceError(eDeviceErrorBits.UnhandledException)
         End Try
     End Sub
     ''' <summary>
@@ -334,7 +345,7 @@ Friend Class Ixrarix6105S
                 UpdateDriveBusAsync(TmpAction)
             End While
         Catch ex As Exception
-            SetDeviceError(DeviceErrorBits.UnhandledException)
+            SetDeviceError(eDeviceErrorBits.UnhandledException)
         End Try
     End Sub
     Private Sub UpdateDriveBusAsync(Action As eDriveAction)
@@ -404,7 +415,7 @@ Friend Class Ixrarix6105S
             mBusTimeForStatusUpdate = CInt(stpw.ElapsedMilliseconds)
         Catch ex As Exception
             Log(eLogLevel.eError, "Exception from " & ex.Source & ", " & ex.Message)
-            SetDeviceError(DeviceErrorBits.UnhandledException)
+            SetDeviceError(eDeviceErrorBits.UnhandledException)
         End Try
 
         ' Raised after failed passes too, so listeners also see the error bits set in the catch.
@@ -423,11 +434,11 @@ Friend Class Ixrarix6105S
 
         ' FuDrvE is only ever added here. It stays set until ClearErrors.
         If IxrarixWinch1.MotionState.InverterFaultCode > 0 Then
-            mErrorBits = mErrorBits Or DeviceErrorBits.FuDrvE
+            mErrorBits = mErrorBits Or eDeviceErrorBits.FuDrvE
         End If
 
         If IxrarixWinch1.MotionState.StoppedOnError Then
-            SetDeviceError(DeviceErrorBits.DeviceError)
+            SetDeviceError(eDeviceErrorBits.DeviceError)
         End If
 
         With mDriveAxis(0)
@@ -522,7 +533,7 @@ Friend Class Ixrarix6105S
                 ToolStripStatusLabel14.ImageIndex = 8
             End If
 
-            If IsDeviceErrorBitSet(DeviceErrorBits.DeviceError) Then
+            If IsDeviceErrorBitSet(eDeviceErrorBits.DeviceError) Then
                 ToolStripStatusLabel15.ImageIndex = 9
             Else
                 ToolStripStatusLabel15.ImageIndex = 10
@@ -708,7 +719,7 @@ Friend Class Ixrarix6105S
         ' is set, otherwise as a communication error.
         If Errs <> "" Then
             If IxrarixWinch1.MotionState.StoppedOnError Then
-                SetDeviceError(DeviceErrorBits.FuDrvE)
+                SetDeviceError(eDeviceErrorBits.FuDrvE)
             Else
                 mHasCommunicationError = True
             End If
@@ -746,7 +757,7 @@ Friend Class Ixrarix6105S
     ''' Fires only if an update pass has not stopped it within its interval.
     ''' </summary>
     Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
-        SetDeviceError(DeviceErrorBits.ProcessSupervision)
+        SetDeviceError(eDeviceErrorBits.ProcessSupervision)
         SupervisorTimer.Stop()
     End Sub
 

@@ -495,7 +495,7 @@ Partial Friend Class Ixrarix6106
             ' This only clears the over-temperature error. A set bit leaves the error bits
             ' unchanged here.
             If (Tmp2 And 2) = 0 Then
-                Me.ClearDeviceError(eErrorBits.ErrOverTemp)
+                Me.ClearDeviceError(eErrorBits.ErrOvrTemp)
             End If
 
             ' Positions are four hex digits read as a signed 16-bit value; for example, "FF38"
@@ -579,7 +579,7 @@ Partial Friend Class Ixrarix6106
                 ToolStripStatusLabel15.ImageIndex = 10
             End If
 
-            If IsDeviceErrorBitSet(RenmeRixlerBase.eErrorBits.ErrOverTemp) Then
+            If IsDeviceErrorBitSet(RenmeRixlerBase.eErrorBits.ErrOvrTemp) Then
                 ToolStripStatusLabel16.ImageIndex = 11
             Else
                 ToolStripStatusLabel16.ImageIndex = 12

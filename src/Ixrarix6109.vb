@@ -101,7 +101,7 @@ Partial Public Class Ixrarix6109
 
         ClearErrors()
 
-        mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & ControlChars.LineFeed, Ans, Err)
+        mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & ControlChars.Lf, Ans, Err)
         If Err = String.Empty Then
             ' The IDFY answer must have at least 15 characters, otherwise Substring throws.
             mFirmware = Ans.Substring(11, 4)
@@ -294,7 +294,7 @@ Partial Public Class Ixrarix6109
         mErrorBits = 0
         If mHasCommunicationError Then
             ' Call Identify. If no Reply, Status remains, un Comm-Error is reset otherwise.
-            mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & ControlChars.LineFeed, Ans, Err)
+            mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & ControlChars.Lf, Ans, Err)
             If Err = String.Empty Then
                 mHasCommunicationError = False
             Else
@@ -316,7 +316,7 @@ Partial Public Class Ixrarix6109
         mDriveAxis(0).OperatingStopwatch.Stop()
         mDriveAxis(1).OperatingStopwatch.Stop()
 
-        mComInterface.RemoteCmd("#" & mBusAddress & "MSTP" & Mask.ToString("X02") & ControlChars.LineFeed, Ans, Err)
+        mComInterface.RemoteCmd("#" & mBusAddress & "MSTP" & Mask.ToString("X02") & ControlChars.Lf, Ans, Err)
         If Err = String.Empty Then
             If Ans <> "OK" Then
                 Log(eseverity.severeerror, Ans & vbCrLf)
@@ -336,7 +336,7 @@ Partial Public Class Ixrarix6109
         ' command.
         If (Mask And &H1) <> 0 Then
             mDriveAxis(0).OperatingStopwatch.Start()
-            mComInterface.RemoteCmd("#" & mBusAddress & "MRUN01" & ControlChars.LineFeed, Ans, Err)
+            mComInterface.RemoteCmd("#" & mBusAddress & "MRUN01" & ControlChars.Lf, Ans, Err)
             If Err = String.Empty Then
                 If Ans <> "OK" Then
                     Log(eseverity.severeerror, Ans & vbCrLf)
@@ -353,7 +353,7 @@ Partial Public Class Ixrarix6109
         If (Mask And &H2) <> 0 Then
             Ans = ""
             mDriveAxis(1).OperatingStopwatch.Start()
-            mComInterface.RemoteCmd("#" & mBusAddress & "MRUN02" & ControlChars.LineFeed, Ans, Err)
+            mComInterface.RemoteCmd("#" & mBusAddress & "MRUN02" & ControlChars.Lf, Ans, Err)
             If Err = String.Empty Then
                 If Ans <> "OK" Then
                     Log(eseverity.severeerror, Ans & vbCrLf)
@@ -372,7 +372,7 @@ Partial Public Class Ixrarix6109
 
         ' Each position is sent as four hex digits in two's complement. For example, 500 gives
         ' "01F4" and -1 gives "FFFF".
-        mComInterface.RemoteCmd("#" & mBusAddress & "SPOS" & p0.ToString("X04") & p1.ToString("X04") & ControlChars.LineFeed, Ans, Err)
+        mComInterface.RemoteCmd("#" & mBusAddress & "SPOS" & p0.ToString("X04") & p1.ToString("X04") & ControlChars.Lf, Ans, Err)
         If Err = String.Empty Then
             If Ans <> "OK" Then
                 Log(eseverity.severeerror, Ans & vbCrLf)
@@ -390,7 +390,7 @@ Partial Public Class Ixrarix6109
 
         ' The flag is reset before sending and set again if the bus reports an error.
         mHasCommunicationError = False
-        mComInterface.RemoteCmd("#" & mBusAddress & "CLRS" & ControlChars.LineFeed, Ans, Err)
+        mComInterface.RemoteCmd("#" & mBusAddress & "CLRS" & ControlChars.Lf, Ans, Err)
         If Err = String.Empty Then
             If Ans <> "OK" Then
                 Log(eseverity.severeerror, Ans & vbCrLf)
@@ -407,7 +407,7 @@ Partial Public Class Ixrarix6109
         Dim Err As String = ""
         Dim TmpInt As Byte
 
-        mComInterface.RemoteCmd("#" & mBusAddress & "GSTS" & ControlChars.LineFeed, Ans, Err)
+        mComInterface.RemoteCmd("#" & mBusAddress & "GSTS" & ControlChars.Lf, Ans, Err)
         If Err = String.Empty Then
             ' YY ZZ = StatusChannel1, StatusChannel2
             Try

@@ -936,7 +936,7 @@ Partial Class Ixrarix6222
     Friend WithEvents GroupBox6 As GroupBox
     Friend WithEvents CheckBox61 As CheckBox
     Friend WithEvents CheckBox60 As CheckBox
-    Friend WithEvents Ixrarix6221 As c
+    Friend WithEvents Ixrarix6221 As Ixrarix6221
     Friend WithEvents CheckBox4 As CheckBox
     Friend WithEvents CheckBox62 As CheckBox
     Friend WithEvents CheckBox10 As CheckBox

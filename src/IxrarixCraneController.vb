@@ -538,6 +538,7 @@ Partial Public Class IxrarixCraneController
 
     'Tick for additional code to be executed after the busy-loop-update
     UpdateWebIO()
+    HandleRemoteControlRequest()
 
     'Supervisor für diesen Tick deaktivieren.
     SupervisorTimer.Stop()

@@ -126,8 +126,8 @@ Public Class RenmeRix
         DiagController.Appearance = eAppearance.SetupPanel
         DebugDlg.Controls.Add(DiagController)
         DebugDlg.Text = "DiagDialog - " & DiagController.Model & " " & DiagController.BusAddress & " FW:" & DiagController.Firmware & " " & DiagController.LongName
-        DiagController.Location = New Point(0)
-        DebugDlg.ClientSize = DiagController.Size
+        CType(DiagController, Control).Location = New Point(0)
+        DebugDlg.ClientSize = CType(DiagController, Control).Size
 
         DebugDlg.StartPosition = StartPosition
         DebugDlg.TopMost = True

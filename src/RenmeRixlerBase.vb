@@ -40,6 +40,38 @@ Public Class RenmeRixlerBase
         ErrDvst = &H4
         ErrChksum = &H8
         ErrOvrTemp = &H10
+        None = 0
+        WrongStartCondition = &H4
+        CommError = &H20
+        eUnsecureConfig = &H40
+        DriveNotInitialized = &H200
+        eConnection = &H200
+        CommunicationError = &H400
+        BusFail = &H400
+        InvalidParkPosition = &H800
+        eConfigError = &H800
+        DriveIsInconsistant = &H1000
+        eOtherErrors = &H1000
+        NotClassified = &H1000
+        Timeout = &H2000
+        CollisionCondition = &H8000
+        eJammedMotor = &H8000
+    End Enum
+    Enum eDeviceError As UInteger
+        Off = 0
+        DriveError = &H100
+        BusError = &H200
+        ConstructorRuns = &H200
+        InvokeTimeout = &H400
+        ControlLoopTiming = &H400
+        InitializeError = &H800
+        InvokeRequired = &H1000
+        ProgramError = &H1000
+        UserAckn = &H2000
+        StoppedOnError = &H8000
+    End Enum
+    Enum eErrorLevels
+        [error] = 3
     End Enum
     Enum eSpecificErrorBits As Integer
         ErrorVahleData = &H10000
@@ -103,7 +135,20 @@ Public Class RenmeRixlerBase
         End Get
     End Property
 
-    Public ReadOnly Property Name As String Implements RenmeRixler.Name
+    ''' <summary>
+    ''' Reads the device name from the facility file. The Designers' Me.Name assignment sets the
+    ''' control name only.
+    ''' </summary>
+    Public Shadows Property Name As String Implements RenmeRixler.Name
+        Get
+            Return mName
+        End Get
+        Set(value As String)
+            MyBase.Name = value
+        End Set
+    End Property
+
+    Public ReadOnly Property DeviceName As String
         Get
             Return mName
         End Get

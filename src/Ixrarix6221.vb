@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Net
 
-Public Class c
+Public Class Ixrarix6221
     Inherits RenmeRixlerBase
 
     ''' <summary>
@@ -198,7 +198,7 @@ Public Class c
         If CraneConfigFilePath Is Nothing OrElse CraneConfigFilePath = "" Then
             Throw New ArgumentException("Config data error, invalid filename.", "CRANECFG")
         Else
-            CraneConfigFilePath = ConfigPath & CraneConfigFilePath
+            CraneConfigFilePath = IxrarixDriveServices.ConfigPath & CraneConfigFilePath
         End If
         Dim CraneConfig As IxrarixCrane6221Config
         Try
@@ -261,7 +261,7 @@ Public Class c
         Err = ""
         ' Ping timeout in milliseconds, checked before the port is opened.
         If My.Computer.Network.Ping(WebIoIp, 600) Then
-            WebIo.Open(IPAddress.Parse(WebIoIp), 13314, Err)
+            WebIo.Open(Net.IPAddress.Parse(WebIoIp), 13314, Err)
             If Not Err = "" Then
                 mHasCommunicationError = True
                 Log(eEvKlass.eError, Err)

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class c
+Partial Class Ixrarix6221
     Inherits Ixrarix.RenmeRixlerBase
 
     'UserControl-Anwender überschreibt die Dispose-Methode, um die Komponentenliste zu bereinigen.
@@ -426,7 +426,7 @@ Partial Class c
     Friend WithEvents GroupBox6 As GroupBox
     Friend WithEvents CheckBox59 As CheckBox
     Friend WithEvents CheckBox58 As CheckBox
-    Friend WithEvents Ixrarix6221 As c
+    Friend WithEvents Ixrarix6221 As Ixrarix6221
     Friend WithEvents CheckBox4 As CheckBox
     Friend WithEvents CheckBox8 As CheckBox
     Friend WithEvents IxrarixCraneAxis1 As IxrarixCraneAxis
