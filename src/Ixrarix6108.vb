@@ -172,7 +172,139 @@ Partial Public Class Ixrarix6108
     Private RequestedAction As eDriveAction
     Private TmpAction As eDriveAction
 
+    ''' <summary>
+    ''' The panel last chosen through Appearance. Kept apart from the panels' Enabled state, which
+    ''' the Enabled property switches.
+    ''' </summary>
+    Private mAppearance As eAppearance = eAppearance.Hidden
+
 
 #End Region
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+
+        ' Bit 512 "not initialized" stays set from construction until InitializeBusHardwareAsync
+        ' has read IDFY, RDCF and GSTS. RenmeRix waits for it to clear. A failed IDFY leaves it set.
+        SetDeviceError(eErrorBits.DriveNotInitialized)
+
+        ' Panel tick and the one-second watchdog of each bus pass (.3.vb), and the worker and
+        ' stopwatch of the host passes (.2.vb).
+        TickTimer = New Timer
+        TickTimer.Interval = 1000
+        SupervisorTimer = New Timer
+        SupervisorTimer.Interval = 1000
+        UpdateAsyncWorker = New System.ComponentModel.BackgroundWorker
+        stpw = New Stopwatch
+
+        '-------------------------------------------------------------------
+        'User Interface: Must use the same size and location for all panels
+        ' Panel1 keeps the size InitializeComponent gave it, already scaled to the font, so the
+        ' panels' contents are not clipped where the system font is larger than the design font.
+        Panel1.Location = New Point(0, 0)
+        Panel2.Location = New Point(0, 0)
+        Panel2.Size = Panel1.Size
+        Me.Size = Panel1.Size
+        Me.Appearance = eAppearance.Hidden
+
+        '-------------------------------------------------------------------------
+        'Placeholder for any additional controls and process data in the panels.
+        MakeStatusImages()
+        StatusStrip1.ImageList = ImageList2
+        StatusStrip2.ImageList = ImageList2
+        PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
+        PictureBox2.SizeMode = PictureBoxSizeMode.Zoom
+    End Sub
+
+    ''' <summary>
+    ''' Placeholder art for the status strips: the 13 images UpdateOperatorPanel1/2 choose by
+    ''' ImageIndex (0 gray when disabled, then pairs of active/inactive for Reached, IsMoving,
+    ''' StopLimit, StopJam, StopCollision and device error).
+    ''' </summary>
+    Private Sub MakeStatusImages()
+        Dim Colors() As Color = {Color.Gainsboro,
+                                 Color.LimeGreen, Color.Gold,
+                                 Color.DodgerBlue, Color.Gainsboro,
+                                 Color.Red, Color.Gainsboro,
+                                 Color.Red, Color.Gainsboro,
+                                 Color.Orange, Color.Gainsboro,
+                                 Color.Red, Color.Gainsboro}
+        For Each c As Color In Colors
+            Dim bmp As New Bitmap(24, 24)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                Using br As New SolidBrush(c)
+                    g.FillEllipse(br, 3, 3, 17, 17)
+                End Using
+                g.DrawEllipse(Pens.DimGray, 3, 3, 17, 17)
+            End Using
+            ImageList2.Images.Add(bmp)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Stores mEnabled, which the operator panel updates read, and switches the operator panels of
+    ''' both axes. The setup panel stays usable.
+    ''' </summary>
+    Public Overrides Property Enabled As Boolean
+        Get
+            Return mEnabled
+        End Get
+        Set(ByVal value As Boolean)
+            mEnabled = value
+            Panel2.Enabled = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Operator and status panels share Panel2; the status panel has no Move and Set buttons and
+    ''' no tick. The host may poll (CanUpdate) only in Hidden and StatusPanel.
+    ''' </summary>
+    Public Overrides Property Appearance As eAppearance
+        Get
+            Return mAppearance
+        End Get
+        Set(ByVal value As eAppearance)
+            mAppearance = value
+            If value = eAppearance.OperatorPanel Then
+                Panel2.Show()
+                Panel1.Hide()
+                IxrarixDeadmanButton1.Enabled = True
+                IxrarixDeadmanButton2.Enabled = True
+                Button18.Enabled = True
+                Button26.Enabled = True
+                TickTimer.Start()
+            ElseIf value = eAppearance.SetupPanel Then
+                Panel2.Hide()
+                Panel1.Show()
+                TickTimer.Start()
+            ElseIf value = eAppearance.StatusPanel Then
+                Panel2.Show()
+                Panel1.Hide()
+                IxrarixDeadmanButton1.Enabled = False
+                IxrarixDeadmanButton2.Enabled = False
+                Button18.Enabled = False
+                Button26.Enabled = False
+                TickTimer.Stop()
+            ElseIf value = eAppearance.Hidden Then
+                Panel1.Hide()
+                Panel2.Hide()
+                TickTimer.Stop()
+            Else
+                'unknown appearance value
+                TickTimer.Stop()
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Reads the config record again (RDCF) for the TEDS backup. If the read fails, the previous
+    ''' answer is returned, or Nothing when the config was never read.
+    ''' </summary>
+    Public Overrides Function ReadTedsBackupString() As String
+        DeviceReadConfig()
+        Return LastRdcfAnswer
+    End Function
 
 End Class
