@@ -157,7 +157,7 @@ Partial Public Class Ixrarix6108
 
     End Function
 
-    Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
 
         Dim TmpAction As eDriveAction
 
@@ -1060,7 +1060,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button18_Click(sender As Object, e As EventArgs)
+    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         Dim pos As Integer
         If Integer.TryParse(TextBox16.Text, pos) Then
             ' The label shows "(not set)" until the next panel refresh writes the set position.
@@ -1069,7 +1069,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub TextBox16_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox16_TextChanged(sender As Object, e As EventArgs) Handles TextBox16.TextChanged
         Dim pos As Integer
         If Integer.TryParse(TextBox16.Text, pos) Then
             TextBox16.BackColor = System.Drawing.SystemColors.Window
@@ -1079,7 +1079,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' Steps are in axis units of 0.1°, so 20 is 2.0°. The value is not clamped to MinPos
@@ -1088,7 +1088,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button16_Click(sender As Object, e As EventArgs)
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' 200 units are 20.0°.
@@ -1096,7 +1096,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button15_Click(sender As Object, e As EventArgs)
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' 1000 units are 100.0°.
@@ -1104,21 +1104,21 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button14_Click(sender As Object, e As EventArgs)
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 20).ToString
         End If
     End Sub
 
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 200).ToString
         End If
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 1000).ToString
@@ -1139,7 +1139,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub TextBox17_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox17_TextChanged(sender As Object, e As EventArgs) Handles TextBox17.TextChanged
         Dim pos As Integer
         If Integer.TryParse(TextBox17.Text, pos) Then
             TextBox17.BackColor = System.Drawing.SystemColors.Window

@@ -47,7 +47,7 @@ Partial Public Class Ixrarix6108
     ''' port is missing or closed, or a communication error is set, so they are sent once polling
     ''' resumes.
     ''' </summary>
-    Private Sub TickTimer_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub TickTimer_Tick(sender As System.Object, e As System.EventArgs) Handles TickTimer.Tick
         If CType(Me, Control).Enabled = False Then Exit Sub
         If mComInterface Is Nothing Then Exit Sub
         If Not mComInterface.IsOpen Then Exit Sub
@@ -154,7 +154,7 @@ Partial Public Class Ixrarix6108
     ''' <summary>
     ''' Each flag is cleared before its update runs, so every answer is applied to the GUI once.
     ''' </summary>
-    Private Sub Ixrarix6108_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Ixrarix6108_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         If MustUpdateGuiAfterInitialize Then
             MustUpdateGuiAfterInitialize = False
             TextBox16.Text() = mDriveAxis(0).CurrentPosition.ToString
@@ -183,12 +183,12 @@ Partial Public Class Ixrarix6108
     ''' <summary>
     ''' Each start of this timer fires once. It sets error 1024, then stops itself.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Tick
         SetDeviceError(1024)
         SupervisorTimer.Stop()
     End Sub
 
-    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
         Dim PositionDelta1 As Integer
         Dim PositionDelta2 As Integer
         Dim Status As String
@@ -250,7 +250,7 @@ Partial Public Class Ixrarix6108
     ''' <summary>
     ''' Mirrors Button8_Click for mDriveAxis(1), using the 02 command variants.
     ''' </summary>
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim PositionDelta1 As Integer
         Dim PositionDelta2 As Integer
         Dim Status As String
@@ -299,7 +299,40 @@ Partial Public Class Ixrarix6108
         mEnabled = OldEnabled
     End Sub
 
-    Private Sub Ixrarix6108_Disposed(sender As Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
+        DeviceClearStatus()
+    End Sub
+
+    ''' <summary>
+    ''' Setup STOP: the same stop mask as the host's StopMoving.
+    ''' </summary>
+    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
+        If NumAxes = 2 Then
+            DeviceMotorStop(3)
+        Else
+            DeviceMotorStop(1)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Setup Read of the status, a plain poll without deadman acknowledge.
+    ''' </summary>
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+        DeviceGetStatus(False)
+    End Sub
+
+    ''' <summary>
+    ''' Setup Read of the raw pot values (DGVL) of both axes.
+    ''' </summary>
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
+        DeviceReadDebugValues()
+    End Sub
+
+    Private Sub Button10_Click(sender As System.Object, e As System.EventArgs) Handles Button10.Click
+        DeviceReadConfig()
+    End Sub
+
+    Private Sub Ixrarix6108_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
         ' Stops ticks that would otherwise keep reading controls and the port after disposal.
         TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
