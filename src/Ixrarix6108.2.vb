@@ -52,7 +52,9 @@ Partial Public Class Ixrarix6108
 
         mComInterface.IsBusInUse = False
 
-        mErrorBits = 0
+        ' Only the "not initialized" bit 512 set in the constructor stays on until the background
+        ' identification below has read IDFY, RDCF and GSTS.
+        mErrorBits = eErrorBits.DriveNotInitialized
         mHasCommunicationError = False
 
         ' Identification runs on a background task so the bus round-trips do not block the caller.
@@ -124,9 +126,11 @@ Partial Public Class Ixrarix6108
                 MustUpdateGuiAfterInitialize = True
                 Invalidate()
 
-                ' The connection error is cleared only after identification, config read, status
-                ' poll and checks have all run.
-                ClearDeviceError(eErrorBits.eConnection)
+                ' The "not initialized" bit 512 is cleared only after identification, config read,
+                ' status poll and checks have all run, and only when none of them lost the bus.
+                If Not mHasCommunicationError Then
+                    ClearDeviceError(eErrorBits.DriveNotInitialized)
+                End If
             End If
         Else
             ' After a failed identification the control stays disabled. ClearErrors retries IDFY.
