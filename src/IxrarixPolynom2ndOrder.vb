@@ -41,7 +41,8 @@ Public Class IxrarixPolynom2ndOrder
         Dim p, q As Double
         ' Solved by completing the square: x = -p ± Sqrt((y - A0)/A2 + p^2), with p =
         ' A1/(2*A2). Example: A0 = 0, A1 = 0, A2 = 1, y = 4 gives 2 here and -2 in InvVal2. A2
-        ' = 0 gives a non-finite result, and a negative q gives NaN.
+        ' = 0 leaves the linear root (y - A0)/A1, and a negative q gives NaN.
+        If mA2 = 0 Then Return (y - mA0) / mA1
         p = mA1 / 2 / mA2
         q = (y - mA0) / mA2 + Pow(p, 2)
         Return -p + Sqrt(q)
@@ -52,6 +53,7 @@ Public Class IxrarixPolynom2ndOrder
     ''' </summary>
     Public Function InvVal2(ByVal y As Double) As Double
         Dim p, q As Double
+        If mA2 = 0 Then Return (y - mA0) / mA1
         p = mA1 / 2 / mA2
         q = (y - mA0) / mA2 + Pow(p, 2)
         Return -p - Sqrt(q)

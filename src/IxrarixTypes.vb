@@ -117,7 +117,7 @@ Public Structure IxrarixPoint
     Public Shared Function Parse(s As String) As IxrarixPoint
         Dim Result As New IxrarixPoint
         If s IsNot Nothing Then
-            If Not s.StartsWith("(") AndAlso s.EndsWith(")") Then
+            If Not (s.StartsWith("(") AndAlso s.EndsWith(")")) Then
                 Throw New FormatException("Brackets () missing: " & s)
             End If
             ' Removes every leading and trailing bracket, not just one pair.

@@ -22,7 +22,7 @@ Public Class IxrarixDriveRecorder
         End Get
     End Property
 
-    Private StartTime As TimeSpan
+    Private StartTime As Date
     Private CountRecords As Integer = 0
 
 
@@ -32,7 +32,7 @@ Public Class IxrarixDriveRecorder
     ''' </summary>
     ''' <param name="FilePathName">File Name</param>
     Public Sub New(ByVal FilePathName As String)
-        StartTime = Now.TimeOfDay
+        StartTime = Now
         ' True appends to an existing file instead of overwriting it.
         wri = New System.IO.StreamWriter(FilePathName, True)
         Running = True
@@ -55,16 +55,13 @@ Public Class IxrarixDriveRecorder
 
         ' For a default time stamp show 10 = 100 msec
         Dim TicksPerSecond As Double = 10
-        Dim nowTime = Now
-        Dim DeltaTime As TimeSpan = nowTime.TimeOfDay
-        DeltaTime = DeltaTime.Subtract(StartTime)
-        ' Stamps are in tenths of a second from the start, e.g. 2.34 s gives 23. StartTime is
-        ' time of day only, so a recording that runs past midnight gets negative stamps.
+        Dim DeltaTime As TimeSpan = Now.Subtract(StartTime)
+        ' Stamps are in tenths of a second from the start, e.g. 2.34 s gives 23.
         Dim TimeStamp As Integer = CInt(TicksPerSecond * DeltaTime.TotalSeconds)
 
-        ' The count is checked before writing, so 1001 lines are written. The next call closes
+        ' The count is checked before writing, so 1000 lines are written. The next call closes
         ' the file, and its data is dropped.
-        If CountRecords > 1000 Then
+        If CountRecords >= 1000 Then
             StopRecording()
         ElseIf Running Then
             Me.CountRecords += 1
