@@ -158,17 +158,22 @@ Public Class RenmeRix
         If Me.MinimumVersion < 3 Then
             Me.LogFeedForward(3, "6200", "DLL mismatch. Program will end.")
             Application.Exit()
+            Exit Sub
         End If
 
         Me.ApplyUserSettings = False
 
-        Threading.Thread.CurrentThread.Name = "UI-Thread"
+        If Threading.Thread.CurrentThread.Name Is Nothing Then Threading.Thread.CurrentThread.Name = "UI-Thread"
         IxrarixDriveServices.TedsBackupPath = Me.DriveControlSetup.TedsPath
         IxrarixDriveServices.ConfigPath = Me.DriveControlSetup.ConfigPath
         IxrarixDriveServices.LogPath = Me.DriveControlSetup.LogPath
 
         Me.DriveControllersPreliminary.Clear()
         TestFacility = IxrarixTestFacility.ReadFromFile(Me.DriveControlSetup.FacilityPathName) 'Reading facility file also declares all devices
+        If TestFacility Is Nothing Then
+            Me.LogFeedForward(3, "6200", "Facility file " & Me.DriveControlSetup.FacilityPathName & ".xml could not be read.")
+            Exit Sub
+        End If
         ' Starts ControlDevices as an empty array, so each ReDim Preserve below grows it by
         ' exactly one.
         ReDim Me.ControlDevices(-1)

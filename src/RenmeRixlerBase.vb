@@ -6,8 +6,8 @@ Imports System.IO.Ports
 
 ''' <summary>
 ''' Base for drive controllers. It holds the bit-coded status, the axis list and the collision
-''' geometry; subclasses supply the device protocol and must override UpdateAxisBasePoints and
-''' UpdateCollisionBodies before any base point change reaches them.
+''' geometry; subclasses supply the device protocol and must override UpdateAxisBasePoints before
+''' any base point change reaches them.
 ''' </summary>
 Public Class RenmeRixlerBase
     Inherits UserControl
@@ -640,8 +640,28 @@ Public Class RenmeRixlerBase
         Throw New NotImplementedException("Function UpdateAxisBasePoints failed in class RenmeRixlerBase.")
     End Sub
 
+    ''' <summary>
+    ''' Places each axis' bodies at its base point and hands the base point on to the devices
+    ''' mounted on that axis. Devices whose bodies are elongated by their own travel override it.
+    ''' </summary>
     Protected Overridable Sub UpdateCollisionBodies()
-        Throw New NotImplementedException("Function UpdateCollisionBodies failed in class RenmeRixlerBase.")
+        For i = 0 To mDriveAxis.Count - 1
+            With mDriveAxis(i)
+                If .CollisionBodies IsNot Nothing Then
+                    For j = 0 To .CollisionBodies.Length - 1
+                        .CollisionBodies(j).Min = .CollisionSize(j).Min + .AxisBasePoint
+                        .CollisionBodies(j).Max = .CollisionSize(j).Max + .AxisBasePoint
+                        .CollisionBodies(j).IsStatic = ParentIsStatic And .DestinationReached
+                        .CollisionBodies(j).Elongate(ParentElongation)
+                    Next
+                End If
+                If .MountedDevices IsNot Nothing Then
+                    For j = 0 To .MountedDevices.Length - 1
+                        .MountedDevices(j).BasePointChanged(.AxisBasePoint, ParentElongation, ParentIsStatic And .DestinationReached)
+                    Next
+                End If
+            End With
+        Next
     End Sub
 
     ''' <summary>
