@@ -128,8 +128,7 @@ Friend Class Drive
             Case "RDCF"
                 Return Rec
             Case "WRCF"
-                If par.Length <> Rec.Length Then Return "ERR:PARM"
-                Hex(par.Substring(0, 8)) : Hex(par.Substring(8))
+                If par.Length <> Rec.Length OrElse Not par.All(AddressOf Uri.IsHexDigit) Then Return "ERR:PARM"
                 Rec = par
                 Return "OK"
             Case "STCF", "CLRS"

@@ -1,7 +1,7 @@
 ' Stand-in for the test-facility hardware: reads the facility XML, builds one stand-in device per
 ' declared drive, position unit, inverter and WebIO module, and serves them on loopback.
 Public Class StandIn
-    Public Shared Verbose As Boolean
+    Friend Shared Verbose As Boolean
     Friend Shared ReadOnly Clock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
     Friend ReadOnly Lk As New Object
     Friend Settings As XmlElement
@@ -37,7 +37,7 @@ Public Class StandIn
         Next
     End Sub
 
-    Public ReadOnly Property Endpoints As String()
+    Friend ReadOnly Property Endpoints As String()
         Get
             Return Served.ToArray()
         End Get
@@ -52,7 +52,7 @@ Public Class StandIn
         SyncLock Lk : Return Modules(ip).Outputs : End SyncLock
     End Function
 
-    Public Sub PulseWebIoInputs(ip As String, bits As UShort)
+    Friend Sub PulseWebIoInputs(ip As String, bits As UShort)
         SyncLock Lk : Modules(ip).Pulse = Modules(ip).Pulse Or bits : End SyncLock
     End Sub
 
@@ -104,7 +104,10 @@ Public Class StandIn
 
     Private Sub Load(facilityXmlFile As String, configPath As String)
         Dim sd As New XmlDocument()
-        sd.Load(Path.Combine(Path.GetDirectoryName(GetType(StandIn).Assembly.Location), "StandIn.xml"))
+        ' Beside the assembly; CodeBase is the original folder when a test runner shadow-copies it.
+        Dim asm = GetType(StandIn).Assembly
+        sd.Load((From d In {Path.GetDirectoryName(New Uri(asm.CodeBase).LocalPath), Path.GetDirectoryName(asm.Location), AppDomain.CurrentDomain.BaseDirectory}
+                 Select f = Path.Combine(d, "StandIn.xml") Where File.Exists(f)).DefaultIfEmpty("StandIn.xml").First())
         Settings = sd.DocumentElement
         Dim doc As New XmlDocument()
         doc.Load(facilityXmlFile)
