@@ -373,9 +373,20 @@ Public Class RenmeRix
                     Me.DriveControllersPreliminary.Add(DriveController)
                     AddHandler DriveController.DriveStatusUpdated, AddressOf DeviceStatusUpdated
 
+                ' The remote control box reads its own WebIO; RenmeRix interprets its inputs in
+                ' DeviceStatusUpdated.
+                Case "IXRARIX6226"
+                    Dim DriveController As New Ixrarix6226
+
+                    DriveController.LogFeeder = AddressOf LogFeedForward
+                    DriveController.ComInterface = Nothing
+                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    Me.DriveControllersPreliminary.Add(DriveController)
+                    AddHandler DriveController.DriveStatusUpdated, AddressOf DeviceStatusUpdated
+                    DriveController.Appearance = eAppearance.Hidden
+
                 Case Else
                     ErrStr = "Unknown drive controller model, check XML: " & TestFacility.DriveControllerDeclaration(i).Model
-                    Me.LogFeedForward(3, "6200", ErrStr)
             End Select
             If ErrStr <> "" Then
                 Me.LogFeedForward(3, "6200", ErrStr)
@@ -463,6 +474,12 @@ Public Class RenmeRix
                 Me.LogFeedForward(1, "6200", "NOT initialized: " & Me.DriveControllersPreliminary(c).LongName & " (" & Me.DriveControllersPreliminary(c).Name & ")")
             End If
         Next
+
+        ' The remote control hands its bits to the crane position units of CB1..CB3. A crane
+        ' that is not declared gets a device of its own that nothing reads.
+        Me.dc1 = If(Me.FindDriveControllerByName("CRANE1POS"), New RenmeRixlerBase)
+        Me.dc2 = If(Me.FindDriveControllerByName("CRANE2POS"), New RenmeRixlerBase)
+        Me.dc3 = If(Me.FindDriveControllerByName("CRANE3POS"), New RenmeRixlerBase)
 
         Me.LogFeedForward(1, "6200", "Total DriveControllers declared: " & TestFacility.DriveControllerDeclaration.Length.ToString & ", Initialized: " & Me.DriveControllers.Count.ToString & vbNewLine)
 
