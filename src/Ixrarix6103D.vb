@@ -1,6 +1,40 @@
 Partial Friend Class Ixrarix6103D
     Inherits RenmeRixlerBase
 
+    Private mBusAddressFront As String
+    Private mBusAddressRear As String
+    Private Index_X As Integer = 0          ' front unit = axis 0
+    Private Index_Y As Integer = 1          ' rear unit = axis 1
+    Private TiltAngle As IxrarixPolynom2ndOrder
+
+    Private stpw As New System.Diagnostics.Stopwatch
+
+    Private LastRdcfAnswerFront As String
+    Private LastRdcfAnswerRear As String
+    Private LastGstsAnswerFront As String
+    Private LastGstsAnswerRear As String
+
+    Private MustUpdateGuiAfterInitialize As Boolean = False
+    Private MustUpdateGuiAfterGetStatus As Boolean = False
+    Private MustUpdateGuiAfterReadConfig As Boolean = False
+
+    Private RequestedAction As eDriveAction
+    Private TmpAction As eDriveAction
+
+    Private mFeatureBitsFront As Byte
+    Private mFeatureBitsRear As Byte
+    Private mDriveEnableStatusFront As Boolean = False
+    Private mDriveEnableStatusRear As Boolean = False
+    Private ErrDeadmanMissingFront As Boolean = False
+    Private ErrDeadmanMissingRear As Boolean = False
+    Private DeadmanCounterFront As Byte = 0
+    Private DeadmanCounterRear As Byte = 0
+    Private IsBelowMaxFront As Boolean = False
+    Private IsBelowMaxRear As Boolean = False
+    Private IsAboveMinFront As Boolean = False
+    Private IsAboveMinRear As Boolean = False
+    Private IsInLimits As Boolean = False
+
     '----- Special behavior ------------------------------------------------------------------
     Private WithEvents UpdateAsyncWorker As System.ComponentModel.BackgroundWorker '  Background thread for updating the hardware
 
