@@ -22,6 +22,7 @@ Partial Class Ixrarix6108
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Ixrarix6108))
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.Label9 = New System.Windows.Forms.Label()
@@ -1511,9 +1512,21 @@ Partial Class Ixrarix6108
         '
         'ImageList2
         '
-        Me.ImageList2.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
-        Me.ImageList2.ImageSize = New System.Drawing.Size(24, 24)
+        Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList2.Images.SetKeyName(0, "ErrorGray.ico")
+        Me.ImageList2.Images.SetKeyName(1, "Reached.ico")
+        Me.ImageList2.Images.SetKeyName(2, "NotReached.ico")
+        Me.ImageList2.Images.SetKeyName(3, "IsMoving.ico")
+        Me.ImageList2.Images.SetKeyName(4, "IsNotMoving.ico")
+        Me.ImageList2.Images.SetKeyName(5, "StopLimit.ico")
+        Me.ImageList2.Images.SetKeyName(6, "StopLimitGray.ico")
+        Me.ImageList2.Images.SetKeyName(7, "JamAlert.ico")
+        Me.ImageList2.Images.SetKeyName(8, "NoJam.ico")
+        Me.ImageList2.Images.SetKeyName(9, "warning.ico")
+        Me.ImageList2.Images.SetKeyName(10, "WarningGray.ico")
+        Me.ImageList2.Images.SetKeyName(11, "575.ico")
+        Me.ImageList2.Images.SetKeyName(12, "WarningGray.ico")
         '
         'ImageList1
         '

@@ -210,37 +210,10 @@ Partial Public Class Ixrarix6108
 
         '-------------------------------------------------------------------------
         'Placeholder for any additional controls and process data in the panels.
-        MakeStatusImages()
         StatusStrip1.ImageList = ImageList2
         StatusStrip2.ImageList = ImageList2
         PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
         PictureBox2.SizeMode = PictureBoxSizeMode.Zoom
-    End Sub
-
-    ''' <summary>
-    ''' Placeholder art for the status strips: the 13 images UpdateOperatorPanel1/2 choose by
-    ''' ImageIndex (0 gray when disabled, then pairs of active/inactive for Reached, IsMoving,
-    ''' StopLimit, StopJam, StopCollision and device error).
-    ''' </summary>
-    Private Sub MakeStatusImages()
-        Dim Colors() As Color = {Color.Gainsboro,
-                                 Color.LimeGreen, Color.Gold,
-                                 Color.DodgerBlue, Color.Gainsboro,
-                                 Color.Red, Color.Gainsboro,
-                                 Color.Red, Color.Gainsboro,
-                                 Color.Orange, Color.Gainsboro,
-                                 Color.Red, Color.Gainsboro}
-        For Each c As Color In Colors
-            Dim bmp As New Bitmap(24, 24)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-                Using br As New SolidBrush(c)
-                    g.FillEllipse(br, 3, 3, 17, 17)
-                End Using
-                g.DrawEllipse(Pens.DimGray, 3, 3, 17, 17)
-            End Using
-            ImageList2.Images.Add(bmp)
-        Next
     End Sub
 
     ''' <summary>
