@@ -433,10 +433,10 @@ Public Class Ixrarix6226
     End Sub
 
     ''' <summary>
-    ''' Polling goes through UpdateDrive, so ticks are dropped while CanUpdate is False.
+    ''' The panel polls the box itself, as the host does not poll a shown panel.
     ''' </summary>
     Private Sub TickTimer_Tick(sender As Object, e As EventArgs) Handles TickTimer.Tick
-        UpdateDrive(eDriveAction.GetStatus)
+        If Not mHasCommunicationError Then UpdateDriveBusAsync(eDriveAction.GetStatus)
     End Sub
 
     Private LastOutputBits As UInteger = 0

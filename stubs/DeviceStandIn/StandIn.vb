@@ -71,6 +71,11 @@ Public Class StandIn
         SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Tensioner).Err = errorBits : End SyncLock
     End Sub
 
+    ' Output bits the library last handed to a 6113 crane position unit.
+    Public Function GetCraneOutputs(ip As String, busAddress As String) As Integer
+        SyncLock Lk : Return DirectCast(Line(ip & "|" & busAddress), PosUnit).Outputs : End SyncLock
+    End Function
+
     ' Drive position (device units), 6113 axis position (mm) or, with the unit id as bus address, winch position (mm).
     Public Function GetPosition(ip As String, busAddress As String, axis As Integer) As Integer
         SyncLock Lk

@@ -124,11 +124,15 @@ Friend Class TestHost
             n = Me.Updates(c)
         End SyncLock
         If Not c.UpdateDrive(Action) Then Return False
-        Return WaitFor(Function()
-                           SyncLock Me.Updates
-                               Return Me.Updates(c) > n
-                           End SyncLock
-                       End Function)
+        Dim Done As Boolean = WaitFor(Function()
+                                          SyncLock Me.Updates
+                                              Return Me.Updates(c) > n
+                                          End SyncLock
+                                      End Function)
+        ' As between a host's timer ticks, the message loop runs once more, so the device's
+        ' worker completes before the next update is asked for.
+        WaitFor(Function() False, 30)
+        Return Done
     End Function
 
     ''' <summary>

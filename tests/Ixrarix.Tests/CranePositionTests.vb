@@ -1,0 +1,49 @@
+''' <summary>
+''' The crane position units CRANE1POS..CRANE3POS (Ixrarix6113) feed the crane process data.
+''' </summary>
+Public Class CranePositionTests
+
+    Private Shared ReadOnly Ip As String = TestHost.Address("127.0.0.12")
+
+    <Fact>
+    Public Sub PolledPositionsReachTheCraneBuffersFreshAndValid()
+        Using h As New TestHost("CRANE1POS", "CRANE2POS", "CRANE3POS")
+            For n = 1 To 3
+                Assert.True(h.Update(h.Device("CRANE" & n.ToString & "POS"), eDriveAction.GetStatus))
+            Next
+            Dim Buffers As IxrarixProcessData() = {h.Rix.ProcessDataCrane1, h.Rix.ProcessDataCrane2, h.Rix.ProcessDataCrane3}
+            For n = 1 To 3
+                Dim pd As IxrarixProcessData = Buffers(n - 1)
+                Assert.Equal(6, pd.ActualValue.Length)
+                Assert.True(pd.IsValid)
+                Assert.True(Now.Subtract(pd.TimeStamp).TotalMilliseconds < 2000)
+                For a = 0 To 5
+                    Assert.Equal(h.Devices.GetPosition(Ip, "0" & n.ToString, a), pd.ActualValue(a))
+                Next
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreachableUnitMakesItsDataInvalidAndTheCraneStops()
+        Using h As New TestHost("CRANE1POS", "CRANE1")
+            Dim Pos As RenmeRixler = h.Device("CRANE1POS")
+            Dim Crane As RenmeRixler = h.Device("CRANE1")
+            Assert.True(h.Update(Pos, eDriveAction.GetStatus))
+            Assert.True(h.Update(Crane, eDriveAction.GetStatus))
+            Assert.Equal(Pos.DriveAxis(0).CurrentPosition, Crane.DriveAxis(0).CurrentPosition)
+
+            h.Devices.SetSilent(Ip, "01", True)
+            Assert.True(h.Update(Pos, eDriveAction.GetStatus))
+            Assert.True(Pos.HasCommunicationError)
+            Assert.False(h.Rix.ProcessDataCrane1.IsValid)
+            ' A crane counts failed process data reads and stops with CommError after three.
+            For i = 1 To 5
+                If Not h.Update(Crane, eDriveAction.GetStatus) Then Exit For
+            Next
+            Assert.NotEqual(0UI, Crane.DeviceErrorBits And &H20UI)
+            Assert.False(Crane.CanUpdate)
+        End Using
+    End Sub
+
+End Class
