@@ -58,9 +58,10 @@ Partial Public Class Ixrarix6108
         mHasCommunicationError = False
 
         ' Identification runs on a background task so the bus round-trips do not block the caller.
-        ' Exceptions thrown there, such as model or axis-count mismatch, stay in the task and
-        ' never reach the caller of Initialize.
+        ' Exceptions thrown there, such as model or axis-count mismatch, do not reach the caller of
+        ' Initialize: they are logged and bit 512 stays set.
         Dim InitializeBusHardwareTask As New System.Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
+        InitializeBusHardwareTask.ContinueWith(Sub(t) Log(eLogType.Error, t.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
         InitializeBusHardwareTask.Start()
 
 
@@ -737,7 +738,7 @@ Partial Public Class Ixrarix6108
 
                 If (SBits And &H4) <> 0 Then
                     'Limit switch feature is per channel, but error bits are shared. 
-                    t1LimSwitch = t1LimSwitch And IsFeatureLimSwitchEnabled
+                    t1LimSwitch = IsFeatureLimSwitchEnabled
                     mStatusBits = mStatusBits Or CULng(1 << 1)
                 Else
                     'We cannot drive away from an actived limit switch, 
@@ -824,12 +825,12 @@ Partial Public Class Ixrarix6108
                     'New for IXRARIX6108 from FW 3.1.0.0
                     If (SBits And &H4) <> 0 Then
                         'Limit switch feature is per channel, but error bits are shared. 
-                        t2LimSwitch = t2LimSwitch And IsFeatureLimSwitchEnabled
+                        t2LimSwitch = IsFeatureLimSwitchEnabled
                         mStatusBits = mStatusBits Or CULng(1 << 2)
                     Else
                         'We cannot drive away from an actived limit switch, 
                         't2LimSwitch means 'drive away only' here.
-                        t1LimSwitch = False
+                        t2LimSwitch = False
                         mStatusBits = mStatusBits And Not CULng(1 << 2)
                     End If
 

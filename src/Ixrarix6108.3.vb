@@ -225,7 +225,7 @@ Partial Public Class Ixrarix6108
         ParentForm.TopMost = TopMostState
 
         'Wait for reply from controller, block all interaction in the meantime
-        OldEnabled = CType(Me, Control).Enabled
+        OldEnabled = mEnabled
         mEnabled = False
 
         Command = ""
@@ -282,7 +282,7 @@ Partial Public Class Ixrarix6108
         ParentForm.TopMost = TopMostState
 
         'Wait for reply from controller, block all interaction in the meantime
-        OldEnabled = CType(Me, Control).Enabled
+        OldEnabled = mEnabled
         mEnabled = False
 
         Command = ""
