@@ -103,6 +103,8 @@ Friend Class Drive
     Private Function Status(a As Integer) As String
         If a >= N Then Return "0000000000"
         Dim s = If(Moving(a) OrElse Jog(a) <> 0, 1, 0) Or If(Reached(a), 2, 0) Or EnaBit
+        ' 6108: limit switch (&H04) while the axis stands at an end of its travel.
+        If Kind = "6108" AndAlso (Pos(a) <= Field(a, 0) OrElse Pos(a) >= Field(a, 1)) Then s = s Or 4
         Return s.ToString("X2") & H4(Pos(a)) & H4(Tgt(a))
     End Function
 
@@ -161,7 +163,8 @@ Friend Class Drive
                 Return "OK"
             Case "DGMR"
                 Dim p = par.TrimStart("!"c), a = 0
-                If p.Length = 4 Then a = Math.Min(N, Math.Max(1, Hex(p.Substring(0, 2)))) - 1 : p = p.Substring(2)
+                ' 6108 form !!aadd: axis aa, dd a direction flag (FF toward Min, 00 toward Max), a run to the end.
+                If p.Length = 4 Then a = Math.Min(N, Math.Max(1, Hex(p.Substring(0, 2)))) - 1 : p = If(p.Substring(2) = "00", "40", "C0")
                 Jog(a) = Convert.ToSByte(p, 16) : Moving(a) = False
                 Return "OK"
             Case "GMDV"
