@@ -1070,6 +1070,9 @@ Partial Public Class Ixrarix6108
         If Integer.TryParse(TextBox16.Text, pos) Then
             ' The label shows "(not set)" until the next panel refresh writes the set position.
             Label131.Text = "(not set)"
+            ' The entry is clamped to MinPos..MaxPos, as SetPosition throws outside them.
+            If pos > mDriveAxis(0).mMaxPos Then pos = mDriveAxis(0).mMaxPos
+            If pos < mDriveAxis(0).mMinPos Then pos = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = pos
         End If
     End Sub
@@ -1140,6 +1143,8 @@ Partial Public Class Ixrarix6108
 
         If Integer.TryParse(TextBox17.Text, pos) Then
             Label231.Text = "(not set)"
+            If pos > mDriveAxis(1).mMaxPos Then pos = mDriveAxis(1).mMaxPos
+            If pos < mDriveAxis(1).mMinPos Then pos = mDriveAxis(1).mMinPos
             mDriveAxis(1).SetPosition = pos
         End If
     End Sub

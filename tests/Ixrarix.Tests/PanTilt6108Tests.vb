@@ -155,6 +155,10 @@ Public Class PanTilt6108Tests
             Hold(c.IxrarixDeadmanButton1, 3500)
             Hold(c.IxrarixDeadmanButton2, 3500)
             Assert.Equal({180, -200}, {h.Devices.GetPosition(Ip, "01", 0), h.Devices.GetPosition(Ip, "01", 1)})
+            ' A set position past MAX is taken as MAX.
+            c.Button15.PerformClick()
+            c.Button18.PerformClick()
+            Assert.Equal(1000, c.DriveAxis(0).mSetPositionRequested)
 
             ' ESC limit run of axis 2 towards MAX while the host keeps the device disabled, then STOP.
             c.Enabled = False
