@@ -139,7 +139,7 @@ Public Class PanTilt6108Tests
     End Sub
 
     <Fact>
-    Public Sub OperatorPanelStepsSetsAndMovesEachAxisAndSetupPanelRunsToALimit()
+    Public Sub OperatorPanelStepsSetsAndMovesEachAxisAndSetupPanelEscRunsUntilStop()
         Using h As New TestHost("PAN1")
             Dim c As Ixrarix6108 = CType(h.Device("PAN1"), Ixrarix6108)
             h.MainForm.Controls.Add(c)
@@ -152,8 +152,8 @@ Public Class PanTilt6108Tests
             c.Button18.PerformClick()
             c.Button21.PerformClick()
             c.Button26.PerformClick()
-            Hold(c.IxrarixDeadmanButton1, 3500)
-            Hold(c.IxrarixDeadmanButton2, 3500)
+            Hold(c.IxrarixDeadmanButton1, 4500)
+            Hold(c.IxrarixDeadmanButton2, 4500)
             Assert.Equal({180, -200}, {h.Devices.GetPosition(Ip, "01", 0), h.Devices.GetPosition(Ip, "01", 1)})
             ' A set position past MAX is taken as MAX.
             c.Button15.PerformClick()
