@@ -74,6 +74,10 @@ Friend Class Ixrarix6105S
     Private WithEvents TickTimer As New Timer
     Private WithEvents StatusIndicatorTimer As New Timer
 
+    ''' <summary>
+    ''' Set by RenmeRix before Initialize: the inverter settings are written before they are verified.
+    ''' </summary>
+    Public ApplyUserSettings As Boolean
     Public VerifyResultWinch1 As String
 
     ''' <summary>
@@ -239,6 +243,7 @@ Friend Class Ixrarix6105S
 
             IxrarixWinch1.ComInterface = Modbus
             IxrarixWinch1.LogFeeder = mLogFeeder
+            IxrarixWinch1.ApplyUserSettings = ApplyUserSettings
             VerifyResultWinch1 = ""
             IxrarixWinch1.Initialize(SlaveAdr0, FuParams0, VerifyResultWinch1, Errs)
             If Errs <> "" Then

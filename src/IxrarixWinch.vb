@@ -79,6 +79,8 @@ Public Class IxrarixWinch
     Friend MotionState As MotionStateStructure
 
     Friend FactoryBarcodeString As String = ""
+    ' Set by the parent when RenmeRix connected through port 8008 (RenmeRix.ApplyUserSettings).
+    Friend ApplyUserSettings As Boolean
     Dim IsConfigurationVerifySuccess As Boolean
 
     Friend HasComError As Object = False
@@ -539,6 +541,11 @@ Public Class IxrarixWinch
                     End If
 
                 End With
+
+                ' On a connection through port 8008 the settings are written before they are
+                ' verified.
+                If ApplyUserSettings Then ApplySettings(Settings, errs)
+                If errs <> "" Then Exit Sub
 
                 ' Read errors from VerifySettings land in ConfigurationVerifyResult, not errs, so
                 ' a failed verify shows the setup warning instead of aborting Initialize.

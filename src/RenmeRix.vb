@@ -619,6 +619,7 @@ Public Class RenmeRix
     Private Sub AddModbusDevice(ByVal Newbie As RenmeRixler, ByVal Modbus As IxrarixModbus, ByVal DriveDeclaration As IxrarixDriveDeclaration, ByRef errs As String)
         Newbie.LogFeeder = AddressOf LogFeedForward
         Newbie.ComInterface = Modbus
+        CType(Newbie, Object).ApplyUserSettings = Me.ApplyUserSettings
         Try
             Newbie.Initialize(DriveDeclaration)
             Newbie.Appearance = eAppearance.Hidden
