@@ -353,6 +353,14 @@ Friend Class Ixrarix6105S
             SetDeviceError(eDeviceErrorBits.UnhandledException)
         End Try
     End Sub
+    ''' <summary>
+    ''' IsBusy stays True until this runs on the UI thread, so an action stored after the DoWork
+    ''' loop's last check is started here instead of being dropped.
+    ''' </summary>
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(Action As eDriveAction)
         Dim Errs As String = ""
         Dim TmpErrs As String = ""
