@@ -19,11 +19,10 @@ Friend Class Ixrarix6105S
         ' Add any initialization after the InitializeComponent() call.
         SetDeviceError(eDeviceErrorBits.DeviceNotInitialized)
 
-        ' Both panels sit at the origin, and the control is resized to whichever panel is shown.
+        ' Both panels sit at the origin with their designer sizes (as scaled to the font), and the
+        ' control is resized to whichever panel is shown.
         Panel1.Location = New Point(0, 0)
         Panel2.Location = New Point(0, 0)
-        Panel1.Size = New Size(514, 505)
-        Panel2.Size = New Size(291, 485)
         Me.Appearance = eAppearance.Hidden
 
         StatusStrip1.ImageList = ImageList1

@@ -142,7 +142,7 @@ Partial Class IxrarixWinch
         '
         Me.Label14.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label14.Location = New System.Drawing.Point(121, 251)
+        Me.Label14.Location = New System.Drawing.Point(121, 279)
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(34, 22)
         Me.Label14.TabIndex = 87
