@@ -1,7 +1,7 @@
 ' Stand-in for the hardware: the frequency inverter of a 6105 winch on Modbus TCP (function 3 and 6),
 ' one per unit id, set up from the winch's FUPARAMS file.
 Friend Class Inverter
-    Public Ip As String, Unit As Byte
+    Public Ip As String, Unit As Byte, Ports As String
     Private ReadOnly Regs As New Dictionary(Of Integer, Integer)
     Private ReadOnly Offset, Scale, AinMin, AinMax, Overshoot As Integer, MmPerHz As Double
     Private Fault, Jog As Integer, Run, AtLimit As Boolean, Ain, Last As Double
@@ -15,7 +15,7 @@ Friend Class Inverter
             Regs(Convert.ToInt32(s.Substring(1, 4), 16)) = CInt(Val(s.Substring(6).Split("%"c, ";"c)(0)))
         Next
         For Each r In {1, 6, &H2000, &H2001, &H200B, &H200D, 1288}
-            If Not Regs.ContainsKey(r) Then Regs(r) = 0
+            If Not Regs.ContainsKey(r) Then Regs(r) = If(r = 1288, 1, 0)
         Next
         Regs(&H2001) = 2500 : Regs(&H200B) = 1 : Regs(&H200D) = 999
         Dim c = doc.SelectSingleNode("/IxrarixWinchConfig/CalibrationValues")
@@ -78,7 +78,7 @@ Friend Class Inverter
         If r >= &H3000 AndAlso r <= &H300D Then
             Select Case r
                 Case &H3000 : Return If(Moving, Regs(&H2001), 0)
-                Case &H300A : Return If(AtLimit, 1, 0) Or If(Run, 2, 0) Or 8
+                Case &H300A : Return If(AtLimit = (Regs(1288) <> 0), 1, 0) Or If(Run, 2, 0) Or 8   ' S1 per limit-switch polarity 1288: 1 NC, 0 NO
                 Case &H300B : Return Regs(&H200B) And 1
                 Case &H300D : Return CInt(Math.Round(Ain))
             End Select

@@ -133,7 +133,7 @@ Public Class StandIn
                     For u = 0 To If(model = "6105D", 1, 0)
                         Dim id = Byte.Parse(Cfg(data, "MODBUSADR" & u))
                         Dim park = If(u < axes.Count, Val(Txt(axes(u), "ParkPosition")), 0)
-                        Units(ip & "|" & id) = New Inverter(Me, ip, id, Path.Combine(configPath, Cfg(data, "FUPARAMS" & u)), CInt(park))
+                        Units(ip & "|" & id) = New Inverter(Me, ip, id, Path.Combine(configPath, Cfg(data, "FUPARAMS" & u)), CInt(park)) With {.Ports = Setting("Inverter", model, "Ports")}
                     Next
                 Case "6221", "6222", "6223"
                     For Each role In {"WEBIO1IP", "WEBIO2IP"}
@@ -162,7 +162,7 @@ Public Class StandIn
         Next
         For Each ip In Units.Values.Select(Function(x) x.Ip).Distinct()
             Dim ids = "Modbus units " & String.Join(" ", Units.Values.Where(Function(x) x.Ip = ip).Select(Function(x) x.Unit.ToString()))
-            If Not lineIps.Contains(ip) Then Serve(ip, 8000, AddressOf ModbusSession, ids)
+            If Not lineIps.Contains(ip) AndAlso Units.Values.First(Function(x) x.Ip = ip).Ports.Contains("8000") Then Serve(ip, 8000, AddressOf ModbusSession, ids)
             Serve(ip, 8008, AddressOf ModbusSession, ids)
         Next
         For Each m In Modules.Values
