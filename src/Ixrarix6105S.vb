@@ -19,11 +19,10 @@ Friend Class Ixrarix6105S
         ' Add any initialization after the InitializeComponent() call.
         SetDeviceError(eDeviceErrorBits.DeviceNotInitialized)
 
-        ' Both panels sit at the origin, and the control is resized to whichever panel is shown.
+        ' Both panels sit at the origin with their designer sizes (as scaled to the font), and the
+        ' control is resized to whichever panel is shown.
         Panel1.Location = New Point(0, 0)
         Panel2.Location = New Point(0, 0)
-        Panel1.Size = New Size(514, 505)
-        Panel2.Size = New Size(291, 485)
         Me.Appearance = eAppearance.Hidden
 
         StatusStrip1.ImageList = ImageList1
@@ -74,6 +73,10 @@ Friend Class Ixrarix6105S
     Private WithEvents TickTimer As New Timer
     Private WithEvents StatusIndicatorTimer As New Timer
 
+    ''' <summary>
+    ''' Set by RenmeRix before Initialize: the inverter settings are written before they are verified.
+    ''' </summary>
+    Public ApplyUserSettings As Boolean
     Public VerifyResultWinch1 As String
 
     ''' <summary>
@@ -239,6 +242,7 @@ Friend Class Ixrarix6105S
 
             IxrarixWinch1.ComInterface = Modbus
             IxrarixWinch1.LogFeeder = mLogFeeder
+            IxrarixWinch1.ApplyUserSettings = ApplyUserSettings
             VerifyResultWinch1 = ""
             IxrarixWinch1.Initialize(SlaveAdr0, FuParams0, VerifyResultWinch1, Errs)
             If Errs <> "" Then
@@ -348,6 +352,14 @@ Friend Class Ixrarix6105S
             SetDeviceError(eDeviceErrorBits.UnhandledException)
         End Try
     End Sub
+    ''' <summary>
+    ''' IsBusy stays True until this runs on the UI thread, so an action stored after the DoWork
+    ''' loop's last check is started here instead of being dropped.
+    ''' </summary>
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(Action As eDriveAction)
         Dim Errs As String = ""
         Dim TmpErrs As String = ""
