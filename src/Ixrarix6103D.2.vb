@@ -885,6 +885,8 @@ Partial Class Ixrarix6103D
     End Sub
 
     Private Sub Ixrarix6103_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        ' A disposed panel's ticks would keep polling the bus.
+        TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
     End Sub
 
