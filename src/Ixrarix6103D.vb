@@ -70,12 +70,28 @@ Partial Friend Class Ixrarix6103D
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         Dim s As String = IxrarixDriveServices.GetTbkString(Me)
-        Dim tbkName As String = s.Substring(12, 40)
+        ' The backup is the writer's prefix Model & Serial & ":", then the front and the rear RDCF
+        ' answer (46 characters each); the unit's record is shown in its setup boxes.
+        Dim tbkName As String = s.Substring(mModel.Length + mSerial.Length + 1, 40)
+        TextBox13.Text = Byte.Parse(tbkName.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox6.Text = Short.Parse(tbkName.Substring(18, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox8.Text = Short.Parse(tbkName.Substring(22, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox9.Text = Short.Parse(tbkName.Substring(26, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox10.Text = Short.Parse(tbkName.Substring(30, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox11.Text = Short.Parse(tbkName.Substring(34, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox12.Text = Byte.Parse(tbkName.Substring(38, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString
     End Sub
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         Dim s As String = IxrarixDriveServices.GetTbkString(Me)
-        Dim tbkName As String = s.Substring(52, 40)
+        Dim tbkName As String = s.Substring(mModel.Length + mSerial.Length + 1 + 46, 40)
+        TextBox1.Text = Byte.Parse(tbkName.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox15.Text = Short.Parse(tbkName.Substring(18, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox7.Text = Short.Parse(tbkName.Substring(22, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox5.Text = Short.Parse(tbkName.Substring(26, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox4.Text = Short.Parse(tbkName.Substring(30, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox3.Text = Short.Parse(tbkName.Substring(34, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox2.Text = Byte.Parse(tbkName.Substring(38, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString
     End Sub
 
     ''' <summary>
@@ -410,11 +426,11 @@ Partial Friend Class Ixrarix6103D
                 Throw New Exception("XML-File DriveAxis Index mismatch.")
             End If
         Next
-        'Initialization of BusAddress for cases that address cannot be read
-        mBusAddressFront = "----"
-        mBusAddressRear = "----"
         FindConfigValue(DriveSetup.ConfigData, "BUSADDRESSFRONT", mBusAddressFront)
         FindConfigValue(DriveSetup.ConfigData, "BUSADDRESSREAR", mBusAddressRear)
+        'Initialization of BusAddress for cases that address cannot be read
+        If mBusAddressFront Is Nothing Then mBusAddressFront = "----"
+        If mBusAddressRear Is Nothing Then mBusAddressRear = "----"
 
         mSerial = ""
         ' This is the display form "front, rear", which reads "----, ----" when neither entry was
@@ -809,20 +825,22 @@ Partial Friend Class Ixrarix6103D
         Dim ErrAns As String = ""
         mDriveAxis(Index_X).OperatingStopwatch.Stop()              '09-10-10
         mDriveAxis(Index_Y).OperatingStopwatch.Stop()              '09-10-10
-        mComInterface.RemoteCmd("#" & mBusAddressFront & "MSTP" & vbLf, ans, ErrAns)
-        mComInterface.RemoteCmd("#" & mBusAddressRear & "MSTP" & vbLf, ans, ErrAns)
         DeadmanCounterFront = 0         '09-10-26
         DeadmanCounterRear = 0          '09-10-26
 
-        If ErrAns = "" Then
-            If ans <> "OK" Then
-                Log(3, ans & vbCrLf)
-                RaiseAnswerErrorFlags(ans)
+        ' Each unit's answer is checked.
+        For Each BusAddress As String In {mBusAddressFront, mBusAddressRear}
+            mComInterface.RemoteCmd("#" & BusAddress & "MSTP" & vbLf, ans, ErrAns)
+            If ErrAns = "" Then
+                If ans <> "OK" Then
+                    Log(3, ans & vbCrLf)
+                    RaiseAnswerErrorFlags(ans)
+                End If
+            Else
+                Log(3, ErrAns & vbCrLf)
+                mHasCommunicationError = True
             End If
-        Else
-            Log(3, ErrAns & vbCrLf)
-            mHasCommunicationError = True
-        End If
+        Next
 
     End Sub
     'DeviceMotorRun
