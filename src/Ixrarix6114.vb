@@ -129,9 +129,9 @@ Public Class Ixrarix6114
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-        ' Dropping the first 12 characters leaves the same field offsets as the RDCF answer parsed
-        ' in DeviceReadConfig and UpdateGuiReadConfig.
-        Dim TedsString As String = IxrarixDriveServices.GetTbkString(Me).Substring(12)
+        ' Dropping the "Model & Serial & ":"" prefix of the backup leaves the same field offsets as
+        ' the RDCF answer parsed in DeviceReadConfig and UpdateGuiReadConfig.
+        Dim TedsString As String = IxrarixDriveServices.GetTbkString(Me).Substring(mModel.Length + mSerial.Length + 1)
 
         TextBox13.Text = Byte.Parse(TedsString.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString()
         ' Hex parsing into Int16 is two's complement, so "FF38" reads as -200.
@@ -252,7 +252,9 @@ Public Class Ixrarix6114
 
         mComInterface.IsBusInUse = False
 
-        mErrorBits = 0UI
+        ' Only the "not initialized" bit 512 from the constructor stays set until the task below
+        ' has read IDFY, RDCF and GSTS.
+        mErrorBits = 512UI
         mHasCommunicationError = False
 
         ' Initialize returns before the device has answered. Anything thrown in the task, the
