@@ -839,6 +839,8 @@ Partial Class Ixrarix6112
         Me.ImageList1.Images.SetKeyName(8, "Jam.ico")
         Me.ImageList1.Images.SetKeyName(9, "warning.ico")
         Me.ImageList1.Images.SetKeyName(10, "WarningGray.ico")
+        Me.ImageList1.Images.SetKeyName(11, "warning.ico")
+        Me.ImageList1.Images.SetKeyName(12, "WarningGray.ico")
         '
         'Ixrarix6112
         '

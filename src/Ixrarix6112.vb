@@ -37,9 +37,9 @@ Partial Public Class Ixrarix6112
     'Sonderfunktion für den Test. Übernimmt EEProm-Daten aus der toolbarKit.
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim TBKString As String = IxrarixDriveServices.GetTbkString(Me)
-        ' The first 12 chars are dropped so the remaining offsets match the RDCF answer. This only
-        ' fills the text boxes; nothing is sent until Write.
-        TBKString = TBKString.Substring(12)
+        ' The "Model & Serial & ":"" prefix of the backup is dropped so the remaining offsets match
+        ' the RDCF answer. This only fills the text boxes; nothing is sent until Write.
+        TBKString = TBKString.Substring(mModel.Length + mSerial.Length + 1)
         TextBox11.Text = Int16.Parse(TBKString.Substring(20, 4), System.Globalization.NumberStyles.AllowHexSpecifier).ToString() 'ParkPos
         TextBox13.Text = Byte.Parse(TBKString.Substring(2, 2), System.Globalization.NumberStyles.AllowHexSpecifier).ToString() 'FeatureBits
         TextBox6.Text = Int16.Parse(TBKString.Substring(4, 4), System.Globalization.NumberStyles.AllowHexSpecifier).ToString()   'PotScl
@@ -118,7 +118,7 @@ Partial Public Class Ixrarix6112
 
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Dim ans As String = "", err As String = ""
         mComInterface.RemoteCmd("#" + mBusAddress + "DGMR!!00" + vbLf, ans, err)
         DeviceMotorStop()
@@ -670,7 +670,7 @@ Partial Public Class Ixrarix6112
                 If (s1 And 16) Then 'DriveEnable Status bit
                     mDriveEnableStatus = True
                 Else
-                    mDriveEnableStatus = True
+                    mDriveEnableStatus = False
                 End If
 
                 'Read and report byte 2 bits:
