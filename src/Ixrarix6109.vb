@@ -437,8 +437,8 @@ Partial Public Class Ixrarix6109
                     mDriveAxis(0).mStopJam = True
                 End If
 
-                ' Both status bytes write the same device error bit 8192, so axis 2's bit decides
-                ' what remains. Both OvrTime indicators show this one bit.
+                ' Both status bytes report into the same device error bit 8192: axis 1 sets or
+                ' clears it, axis 2 can only add to it. Both OvrTime indicators show this one bit.
                 If (TmpInt And &H80) = 0 Then
                     ClearDeviceError(8192UI)
                 Else
@@ -467,11 +467,7 @@ Partial Public Class Ixrarix6109
                     mDriveAxis(1).mStopJam = True
                 End If
 
-                If (TmpInt And &H80) = 0 Then
-                    ClearDeviceError(8192UI)
-                Else
-                    SetDeviceError(8192UI)
-                End If
+                If (TmpInt And &H80) <> 0 Then SetDeviceError(8192UI)
 
 
                 mDriveAxis(1).mCurrentPosition = Short.Parse(Ans.Substring(12, 4), NumberStyles.AllowHexSpecifier)
