@@ -35,6 +35,9 @@ Friend Class Drive
     Private Rec As String
     Private ReadOnly Pos(1), Tgt(1), Rate(1) As Double, Moving(1) As Boolean, Jog(1) As Integer
     Private Deadman As Integer, Last As Double
+    ' Status bits of axis a the drive's inputs toggle (a limit switch, jam or error bit set, the
+    ' drive-enable bit cleared); bits 8-15 go to the second status byte of the one-axis layouts.
+    Public Flags(1) As Integer
 
     Public Sub New(owner As StandIn, model As String, ip As String, bus As String, axes As Integer)
         MyBase.New(owner, model, ip, bus)
@@ -102,7 +105,8 @@ Friend Class Drive
 
     Private Function Status(a As Integer) As String
         If a >= N Then Return "0000000000"
-        Dim s = If(Moving(a) OrElse Jog(a) <> 0, 1, 0) Or If(Reached(a), 2, 0) Or EnaBit
+        ' The 6109 has no reached bit; its &H02 is a switch input.
+        Dim s = (If(Moving(a) OrElse Jog(a) <> 0, 1, 0) Or If(Reached(a) AndAlso Kind <> "6109", 2, 0) Or EnaBit) Xor (Flags(a) And &HFF)
         Return s.ToString("X2") & H4(Pos(a)) & H4(Tgt(a))
     End Function
 
@@ -142,12 +146,14 @@ Friend Class Drive
                         Return Status(0)
                     Case Else
                         Dim s = Status(0)
-                        Return s.Substring(0, 2) & "00" & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
+                        Return s.Substring(0, 2) & (Flags(0) >> 8).ToString("X2") & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
                 End Select
             Case "SPOS"
                 If par.Length < 4 * N Then Return "ERR:PARM"
+                Dim t = Enumerable.Range(0, N).Select(Function(a) CInt(Convert.ToInt16(par.Substring(4 * a, 4), 16))).ToArray()
+                If Enumerable.Range(0, N).Any(Function(a) t(a) < Field(a, 0) OrElse t(a) > Field(a, 1)) Then Return "ERR:PARM"
                 For a = 0 To N - 1
-                    Tgt(a) = Convert.ToInt16(par.Substring(4 * a, 4), 16)
+                    Tgt(a) = t(a)
                 Next
                 Return "OK"
             Case "MRUN", "MSTP"

@@ -76,6 +76,11 @@ Public Class StandIn
         SyncLock Lk : Return DirectCast(Line(ip & "|" & busAddress), PosUnit).Outputs : End SyncLock
     End Function
 
+    ' Status bits a TCP line drive's axis reports toggled (see Drive.Flags); 0 = as computed.
+    Public Sub SetDriveFlags(ip As String, busAddress As String, axis As Integer, bits As Integer)
+        SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Drive).Flags(axis) = bits : End SyncLock
+    End Sub
+
     ' Drive position (device units), 6113 axis position (mm) or, with the unit id as bus address, winch position (mm).
     Public Function GetPosition(ip As String, busAddress As String, axis As Integer) As Integer
         SyncLock Lk
