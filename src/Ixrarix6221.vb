@@ -53,15 +53,17 @@ Public Class Ixrarix6221
     Private MustUpdateWebIOGuiAfterGetStatus As Boolean = False
     Private MustUpdateGuiCranePositions As Boolean = False
 
-    Private WithEvents DeadmanTimer As New Timer
+    ' Thread timers: the host's updates start them on the worker thread, which has no message loop
+    ' for a Forms timer.
+    Private WithEvents DeadmanTimer As New System.Timers.Timer
 
-    Private WithEvents SupervisorTimer As New Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
 
     Private DoOnceInitSetPosGui As Boolean = False
     ''' <summary>
     ''' Each entry is used directly as an index into mDriveAxis by FindNextAxis.
     ''' </summary>
-    Public AxisPositioningOrder() As Integer = {0, 1, 2, 3, 4, 5}
+    Public AxisPositioningOrder() As Integer = {0, 1, 2}
 
     Private stpw As New Stopwatch
     Private BusTask As Task
@@ -163,7 +165,7 @@ Public Class Ixrarix6221
         SendStopBitsImmediately()
     End Sub
 
-    Private Sub DeadmanTimer_Tick(sender As Object, e As EventArgs) Handles DeadmanTimer.Tick
+    Private Sub DeadmanTimer_Tick(sender As Object, e As EventArgs) Handles DeadmanTimer.Elapsed
         Dim ErrorMsg As String = ""
         SetDeviceError(&H2000UI)
         DeadmanTimer.Stop()
@@ -203,6 +205,7 @@ Public Class Ixrarix6221
         Dim CraneConfig As IxrarixCrane6221Config
         Try
             CraneConfig = IxrarixCrane6221Config.ReadFromFile(CraneConfigFilePath, Err)
+            If CraneConfig Is Nothing Then Throw New Exception(Err)
         Catch ex As Exception
             Err = "Datei " & CraneConfigFilePath & " konnte nicht gelesen werden." & vbNewLine
             Throw New Exception(Err, ex)
@@ -933,7 +936,7 @@ Public Class Ixrarix6221
         CheckBox3.Checked = TickTimer.Enabled
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' Fires only if an update did not finish in time.
         SetDeviceError(&H400UI)
         SupervisorTimer.Stop()
@@ -957,6 +960,8 @@ Public Class Ixrarix6221
 
     Private Sub Ixrarix6221_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         UpdateAsyncWorker.Dispose()
+        DeadmanTimer.Dispose()
+        SupervisorTimer.Dispose()
         WebIo.Close()
     End Sub
 #End Region

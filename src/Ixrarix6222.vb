@@ -124,18 +124,17 @@ Public Class Ixrarix6222
     End Sub
 
     ''' <summary>
-    ''' Handles the same StopButtonClick events as Button7_Click, so every axis stop click sends the
-    ''' emergency stop bits and also runs UpdateTargetBodies.
+    ''' A set position typed into an axis panel moves the target bodies.
     ''' </summary>
-    Private Sub ButtonSetPos_Click() Handles IxrarixCraneAxis7.StopButtonClick, _
-                                            IxrarixCraneAxis6.StopButtonClick, _
-                                            IxrarixCraneAxis5.StopButtonClick, _
-                                            IxrarixCraneAxis4.StopButtonClick, _
-                                            IxrarixCraneAxis9.StopButtonClick, _
-                                            IxrarixCraneAxis8.StopButtonClick, _
-                                            IxrarixCraneAxis3.StopButtonClick, _
-                                            IxrarixCraneAxis2.StopButtonClick, _
-                                            IxrarixCraneAxis1.StopButtonClick
+    Private Sub ButtonSetPos_Click() Handles IxrarixCraneAxis7.SetPositionChanged, _
+                                            IxrarixCraneAxis6.SetPositionChanged, _
+                                            IxrarixCraneAxis5.SetPositionChanged, _
+                                            IxrarixCraneAxis4.SetPositionChanged, _
+                                            IxrarixCraneAxis9.SetPositionChanged, _
+                                            IxrarixCraneAxis8.SetPositionChanged, _
+                                            IxrarixCraneAxis3.SetPositionChanged, _
+                                            IxrarixCraneAxis2.SetPositionChanged, _
+                                            IxrarixCraneAxis1.SetPositionChanged
         UpdateTargetBodies()
     End Sub
 
@@ -193,6 +192,7 @@ Public Class Ixrarix6222
         'Gerätespezifische Files einlesen
         Try
             Cc = IxrarixCrane6222Config.ReadFromFile(CraneConfigFile, ErrText)
+            If Cc Is Nothing Then Throw New Exception(ErrText)
         Catch ex As Exception
             ' The read error is rethrown with the file name, and the original exception is kept as
             ' the inner exception.

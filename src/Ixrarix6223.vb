@@ -223,6 +223,7 @@ Public Class Ixrarix6223
         ' inner one.
         Try
             CraneConfig = IxrarixCrane6223Config.ReadFromFile(Dev1Name, ErrorLines)
+            If CraneConfig Is Nothing Then Throw New Exception(ErrorLines)
         Catch ex As Exception
             ErrorLines = "Datei " & Dev1Name & " konnte nicht gelesen werden." & vbCrLf
             Throw New Exception(ErrorLines, ex)
@@ -342,14 +343,15 @@ Public Class Ixrarix6223
             End If
         Next
 
-        ' These are simulation start positions per crane name. Any other name keeps the existing
-        ' simulated values.
+        ' These are simulation start positions per crane name. Any other name starts all axes at 0.
         If Me.mName = "BR1" Then
             ProcessDataSimulated.ActualValue = New Integer() {30000, -8000, -4000, 0, 4000, 6500}
         ElseIf Me.mName = "BR2" Then
             ProcessDataSimulated.ActualValue = New Integer() {16000, -8000, -4200, 250, 4500, 8200}
         ElseIf Me.mName = "BR3" Then
             ProcessDataSimulated.ActualValue = New Integer() {-5000, -8000, -4500, 500, 5000, 7500}
+        Else
+            ProcessDataSimulated.ActualValue = New Integer(mDriveAxis.Count - 1) {}
         End If
 
         GroupX = New IxrarixCraneController.IxrarixCraneGroupX
@@ -1200,6 +1202,8 @@ Public Class Ixrarix6223
 
     Private Sub TickTimer_Tick(sender As System.Object, e As System.EventArgs) Handles TickTimer.Tick
         Dim ReqEnableDriving As Boolean
+        ' Set by a dead man action that already ran this tick's update.
+        IsGetStatusDone = False
 
         ' In ALL mode the MOVE ALL button drives every axis. The first press starts, holding
         ' continues, a missed confirmation stops and resets the button, and idle only polls.
@@ -1238,9 +1242,9 @@ Public Class Ixrarix6223
                 SupervisorTimer.Interval = 1000
                 SupervisorTimer.Start()
             End If
-            ' Status is polled on every tick in single-axis mode, whether or not driving is
-            ' allowed.
-            UpdateDriveBusAsync(eDriveAction.GetStatus)
+            ' Status is polled on every tick in single-axis mode that no dead man action updated,
+            ' whether or not driving is allowed.
+            If Not IsGetStatusDone Then UpdateDriveBusAsync(eDriveAction.GetStatus)
         End If
         ' Label1 changes colour on every tick, as a visible sign that the timer runs.
         If Label1.BackColor = Color.YellowGreen Then

@@ -6,15 +6,16 @@ Partial Public Class IxrarixCraneController
 #Region " Declarations"
   ''' <summary>
   ''' The dead man timer is stopped on every update, so it fires only when no update arrives within
-  ''' its interval after it was started.
+  ''' its interval after it was started. It and the supervisor are thread timers, because the host's
+  ''' updates start them on the worker thread, which has no message loop for a Forms timer.
   ''' </summary>
   Protected WithEvents TickTimer As Timer = New Timer
-  Protected WithEvents DeadmanTimer As Timer = New Timer
+  Protected WithEvents DeadmanTimer As System.Timers.Timer = New System.Timers.Timer
   ''' <summary>
   ''' Started with 1000 ms before each update pass and stopped at the end of UpdateDriveBusAsync, so
   ''' a tick means one update ran over a second.
   ''' </summary>
-  Protected WithEvents SupervisorTimer As Timer = New Timer
+  Protected WithEvents SupervisorTimer As System.Timers.Timer = New System.Timers.Timer
 
   'Container class for collision and primary data exchange
   Protected ProcessDataSimulated As IxrarixProcessData = New IxrarixProcessData
@@ -196,7 +197,7 @@ Partial Public Class IxrarixCraneController
 #End Region
 
 #Region " Timers"
-  Private Sub DeadmanTimer_Tick(sender As Object, e As System.EventArgs) Handles DeadmanTimer.Tick
+  Private Sub DeadmanTimer_Tick(sender As Object, e As System.EventArgs) Handles DeadmanTimer.Elapsed
     DeadmanTimer.Stop()
     SetDeviceError(eErrorBits.Timeout)
     Log(eLogLevel.ErrorMessage, "Stopped by dead man timer.")
@@ -204,7 +205,7 @@ Partial Public Class IxrarixCraneController
     SendEmergencyStopBitsImmediately()
   End Sub
 
-  Private Sub SupervisorTimer_Tick(sender As Object, e As System.EventArgs) Handles SupervisorTimer.Tick
+  Private Sub SupervisorTimer_Tick(sender As Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
     SupervisorTimer.Stop()
     'Fehler-Bit für Superviser-Timeout setzen.
     SetDeviceError(eErrorBits.BusFail)
@@ -789,14 +790,14 @@ Partial Public Class IxrarixCraneController
         ElseIf mDriveAxis(ActiveAxis).mStopJam Then
           Call NewCraneState(eCraneState.StopAndSelect)
         ElseIf mDriveAxis(ActiveAxis).mIsInBrakingDistance Then
-          ' In simulation, the braking distance is added at once to mimic the axis coasting to its
-          ' target.
+          ' In simulation, the rest of the way (at most the braking distance) is added at once to
+          ' mimic the axis coasting to its target.
           If IsSimulationMode Then
             If mDriveAxis(ActiveAxis).mCurrentPosition < mDriveAxis(ActiveAxis).mSetPositionRequested Then
-              ProcessDataSimulated.ActualValue(ActiveAxis) += mDriveAxis(ActiveAxis).BrakingDistance
+              ProcessDataSimulated.ActualValue(ActiveAxis) += Math.Min(mDriveAxis(ActiveAxis).BrakingDistance, mDriveAxis(ActiveAxis).mSetPositionRequested - mDriveAxis(ActiveAxis).mCurrentPosition)
               Debug.WriteLine(mName & " Add brake dist FWD")
             Else
-              ProcessDataSimulated.ActualValue(ActiveAxis) -= mDriveAxis(ActiveAxis).BrakingDistance
+              ProcessDataSimulated.ActualValue(ActiveAxis) -= Math.Min(mDriveAxis(ActiveAxis).BrakingDistance, mDriveAxis(ActiveAxis).mCurrentPosition - mDriveAxis(ActiveAxis).mSetPositionRequested)
               Debug.WriteLine(mName & " Add brake dist RVS")
             End If
           End If
@@ -896,9 +897,6 @@ Partial Public Class IxrarixCraneController
           End If
 
         ElseIf CraneStopCountDown = 1 Then
-          'GROUP here
-          ClearCraneSelectionBits()
-
           'Set the IsMoving flags (for timer slope allocation) FALSE
           If Not (GroupX Is Nothing) AndAlso GroupX.IsMoving Then
             GroupX.IsMoving = False
@@ -909,6 +907,8 @@ Partial Public Class IxrarixCraneController
           Else
             Debug.WriteLine("S&S Exception skip")
           End If
+          'GROUP here (after the group test above, as it clears the IsMoving flags)
+          ClearCraneSelectionBits()
           CraneStopCountDown = 0
 
         ElseIf CraneStopCountDown > 0 Then
@@ -934,6 +934,9 @@ Partial Public Class IxrarixCraneController
             SetDeviceError(eErrorBits.CollisionCondition)
           End If
 
+          ' A stop right after a selection comes here without the count-down, so the selection
+          ' is cleared here too.
+          ClearCraneSelectionBits()
           NewCraneState(eCraneState.IdleFinished)
 
         ElseIf CraneStopCountDown = 1 Then
@@ -966,6 +969,10 @@ Partial Public Class IxrarixCraneController
         IsOneAxisSetupMove = False
         'Drive Ready: Busy Bit löschen
         ClearStatusBit(eStatusBits.Busy)
+        ' Every way to idle (finish, emergency stop) ends the operating time of all axes.
+        For Axis As Integer = 0 To mDriveAxis.Count - 1
+          mDriveAxis(Axis).OperatingStopwatch.Stop()
+        Next
 #End Region
       Case eCraneState.BeginAndHorn
 #Region " Start subway sequence, prepare ActivateHornFromPositioningSequencer flag "
@@ -1023,6 +1030,8 @@ Partial Public Class IxrarixCraneController
   ''' First decides whether any axis can start or waits, then walks AxisPositioningOrder once
   ''' round-robin, from after the last candidate, and returns the first startable axis. A startable
   ''' axis absent from AxisPositioningOrder is never picked.
+  ''' An axis inside its braking distance is not startable: Moving would stop it at once, so a
+  ''' target that close is left as it is.
   ''' </summary>
   Private Function FindNextAxis() As eAxisSearchResult
     Dim Axis As Integer
@@ -1039,7 +1048,7 @@ Partial Public Class IxrarixCraneController
     'Check if any axis is startable -> Run
     For Axis = 0 To mDriveAxis.Count - 1
       With mDriveAxis(Axis)
-        If .mDestinationReached = False _
+        If .mDestinationReached = False AndAlso .mIsInBrakingDistance = False _
                 AndAlso .mCollisionWait = False AndAlso .mCollisionStop = False _
                 AndAlso .mStopJam = False Then
           CraneHasAvailableAxis = True
@@ -1056,7 +1065,7 @@ Partial Public Class IxrarixCraneController
       For Index As Integer = 0 To AxisPositioningOrder.Count - 1
         Axis = GetNextAxisCandidate()
         With mDriveAxis(Axis)
-          If .mDestinationReached = False AndAlso .mCollisionWait = False AndAlso .mCollisionStop = False AndAlso .mStopJam = False Then
+          If .mDestinationReached = False AndAlso .mIsInBrakingDistance = False AndAlso .mCollisionWait = False AndAlso .mCollisionStop = False AndAlso .mStopJam = False Then
             ActiveAxis = Axis
             Return eAxisSearchResult.AxisFound
           End If
@@ -1121,6 +1130,8 @@ Partial Public Class IxrarixCraneController
   Private Sub Ixrarix6223_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
     ' Control was disposed ... 
     UpdateAsyncWorker.Dispose()
+    DeadmanTimer.Dispose()
+    SupervisorTimer.Dispose()
   End Sub
 
   ''' <summary>

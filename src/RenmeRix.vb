@@ -301,7 +301,7 @@ Public Class RenmeRix
                     DriveController.ProcessDataProvider = AddressOf ShareProcessData6221
                     DriveController.ComInterface = Nothing
 
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     ReDim Preserve Me.ControlDevices(Me.ControlDevices.Length)
                     Me.ControlDevices(Me.ControlDevices.Length - 1) = New IxrarixControlDevice
@@ -316,7 +316,7 @@ Public Class RenmeRix
                     DriveController.ProcessDataProvider = AddressOf ShareProcessData6222
                     DriveController.ComInterface = Nothing             'NOTE: 6222 has no communication interface, it reads from shared memory
 
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     Me.ProcessData6222 = New IxrarixProcessData
                     ' Nine entries, indices 0 to 8, matching the nine values copied in
@@ -335,7 +335,7 @@ Public Class RenmeRix
                     DriveController.CollisionRuleChecker = AddressOf CollisionChecker
                     DriveController.OemDistanceLimitChecker = AddressOf OemLimitChecker
                     DriveController.ComInterface = Nothing             'NOTE: 6223 has no communication interface, it reads from shared memory
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
 
                     ' Only BR1, BR2 and BR3 get a process data provider, each bound to the
@@ -369,7 +369,7 @@ Public Class RenmeRix
                     DriveController.LogFeeder = AddressOf LogFeedForward
                     DriveController.CollisionRuleChecker = AddressOf CollisionChecker
                     DriveController.ComInterface = Nothing             'NOTE: 6223 has no communication interface, it reads from shared memory
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     AddHandler DriveController.DriveStatusUpdated, AddressOf DeviceStatusUpdated
 
@@ -612,6 +612,20 @@ Public Class RenmeRix
             Newbie.Enabled = False
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Initializes a crane controller. As in AddDriveController, a failure (such as an unreadable
+    ''' crane config) goes to errs and the controller is not kept.
+    ''' </summary>
+    Private Function InitializeCrane(ByVal Newbie As RenmeRixler, ByVal DriveDeclaration As IxrarixDriveDeclaration, ByRef errs As String) As Boolean
+        Try
+            Newbie.Initialize(DriveDeclaration)
+            Return True
+        Catch ex As Exception
+            errs = "DriveController initialize failed, Name: " & DriveDeclaration.Name & " - " & ex.Message & vbNewLine
+            Return False
+        End Try
+    End Function
 
     ''' <summary>
     ''' Unlike AddDriveController, no DriveStatusUpdated handler is attached to Modbus devices.
