@@ -1594,9 +1594,12 @@ Public Class Ixrarix6222
                 End If
 
             Else
+                ' Started with a 1000 ms interval on every tick in single axis mode, before this
+                ' tick's update, which stops it at its end.
+                SupervisorTimer.Interval = 1000
+                SupervisorTimer.Start()
+
                 ' Start with Grouped axes.
-
-
                 DoDeadmanBtnAction(0, IxrarixCraneAxis1.IxrarixDeadmanButton1)
                 DoDeadmanBtnAction(1, IxrarixCraneAxis2.IxrarixDeadmanButton1)
                 DoDeadmanBtnAction(2, IxrarixCraneAxis3.IxrarixDeadmanButton1)
@@ -1608,11 +1611,6 @@ Public Class Ixrarix6222
                 DoDeadmanBtnAction(6, IxrarixCraneAxis7.IxrarixDeadmanButton1)
                 DoDeadmanBtnAction(7, IxrarixCraneAxis8.IxrarixDeadmanButton1)
                 DoDeadmanBtnAction(8, IxrarixCraneAxis9.IxrarixDeadmanButton1)
-
-
-                ' Started with a 1000 ms interval on every tick in single axis mode.
-                SupervisorTimer.Interval = 1000
-                SupervisorTimer.Start()
 
             End If
         End If

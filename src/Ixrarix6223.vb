@@ -1232,15 +1232,16 @@ Public Class Ixrarix6223
                     End If
                 End If
             Else
+                ' Started before this tick's update, which stops it at its end.
+                SupervisorTimer.Interval = 1000
+                SupervisorTimer.Start()
+
                 Me.DoDeadmanBtnAction(0, Me.IxrarixCraneAxis1.IxrarixDeadmanButton1)
                 Me.DoDeadmanBtnAction(1, Me.IxrarixCraneAxis2.IxrarixDeadmanButton1)
                 Me.DoDeadmanBtnAction(2, Me.IxrarixCraneAxis3.IxrarixDeadmanButton1)
                 Me.DoDeadmanBtnAction(3, Me.IxrarixCraneAxis4.IxrarixDeadmanButton1)
                 Me.DoDeadmanBtnAction(4, Me.IxrarixCraneAxis5.IxrarixDeadmanButton1)
                 Me.DoDeadmanBtnAction(5, Me.IxrarixCraneAxis6.IxrarixDeadmanButton1)
-
-                SupervisorTimer.Interval = 1000
-                SupervisorTimer.Start()
             End If
             ' Status is polled on every tick in single-axis mode that no dead man action updated,
             ' whether or not driving is allowed.

@@ -176,8 +176,6 @@ Partial Class IxrarixCraneAxis
         '
         'IxrarixCraneAxis
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.GroupBox2)
         Me.Name = "IxrarixCraneAxis"
         Me.Size = New System.Drawing.Size(130, 380)
