@@ -52,13 +52,16 @@ Partial Public Class Ixrarix6108
 
         mComInterface.IsBusInUse = False
 
-        mErrorBits = 0
+        ' Only the "not initialized" bit 512 set in the constructor stays on until the background
+        ' identification below has read IDFY, RDCF and GSTS.
+        mErrorBits = eErrorBits.DriveNotInitialized
         mHasCommunicationError = False
 
         ' Identification runs on a background task so the bus round-trips do not block the caller.
-        ' Exceptions thrown there, such as model or axis-count mismatch, stay in the task and
-        ' never reach the caller of Initialize.
+        ' Exceptions thrown there, such as model or axis-count mismatch, do not reach the caller of
+        ' Initialize: they are logged and bit 512 stays set.
         Dim InitializeBusHardwareTask As New System.Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
+        InitializeBusHardwareTask.ContinueWith(Sub(t) Log(eLogType.Error, t.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
         InitializeBusHardwareTask.Start()
 
 
@@ -124,9 +127,11 @@ Partial Public Class Ixrarix6108
                 MustUpdateGuiAfterInitialize = True
                 Invalidate()
 
-                ' The connection error is cleared only after identification, config read, status
-                ' poll and checks have all run.
-                ClearDeviceError(eErrorBits.eConnection)
+                ' The "not initialized" bit 512 is cleared only after identification, config read,
+                ' status poll and checks have all run, and only when none of them lost the bus.
+                If Not mHasCommunicationError Then
+                    ClearDeviceError(eErrorBits.DriveNotInitialized)
+                End If
             End If
         Else
             ' After a failed identification the control stays disabled. ClearErrors retries IDFY.
@@ -157,7 +162,7 @@ Partial Public Class Ixrarix6108
 
     End Function
 
-    Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
 
         Dim TmpAction As eDriveAction
 
@@ -733,7 +738,7 @@ Partial Public Class Ixrarix6108
 
                 If (SBits And &H4) <> 0 Then
                     'Limit switch feature is per channel, but error bits are shared. 
-                    t1LimSwitch = t1LimSwitch And IsFeatureLimSwitchEnabled
+                    t1LimSwitch = IsFeatureLimSwitchEnabled
                     mStatusBits = mStatusBits Or CULng(1 << 1)
                 Else
                     'We cannot drive away from an actived limit switch, 
@@ -820,12 +825,12 @@ Partial Public Class Ixrarix6108
                     'New for IXRARIX6108 from FW 3.1.0.0
                     If (SBits And &H4) <> 0 Then
                         'Limit switch feature is per channel, but error bits are shared. 
-                        t2LimSwitch = t2LimSwitch And IsFeatureLimSwitchEnabled
+                        t2LimSwitch = IsFeatureLimSwitchEnabled
                         mStatusBits = mStatusBits Or CULng(1 << 2)
                     Else
                         'We cannot drive away from an actived limit switch, 
                         't2LimSwitch means 'drive away only' here.
-                        t1LimSwitch = False
+                        t2LimSwitch = False
                         mStatusBits = mStatusBits And Not CULng(1 << 2)
                     End If
 
@@ -1060,16 +1065,19 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button18_Click(sender As Object, e As EventArgs)
+    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         Dim pos As Integer
         If Integer.TryParse(TextBox16.Text, pos) Then
             ' The label shows "(not set)" until the next panel refresh writes the set position.
             Label131.Text = "(not set)"
+            ' The entry is clamped to MinPos..MaxPos, as SetPosition throws outside them.
+            If pos > mDriveAxis(0).mMaxPos Then pos = mDriveAxis(0).mMaxPos
+            If pos < mDriveAxis(0).mMinPos Then pos = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = pos
         End If
     End Sub
 
-    Private Sub TextBox16_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox16_TextChanged(sender As Object, e As EventArgs) Handles TextBox16.TextChanged
         Dim pos As Integer
         If Integer.TryParse(TextBox16.Text, pos) Then
             TextBox16.BackColor = System.Drawing.SystemColors.Window
@@ -1079,7 +1087,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' Steps are in axis units of 0.1°, so 20 is 2.0°. The value is not clamped to MinPos
@@ -1088,7 +1096,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button16_Click(sender As Object, e As EventArgs)
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' 200 units are 20.0°.
@@ -1096,7 +1104,7 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button15_Click(sender As Object, e As EventArgs)
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             ' 1000 units are 100.0°.
@@ -1104,21 +1112,21 @@ Partial Public Class Ixrarix6108
         End If
     End Sub
 
-    Private Sub Button14_Click(sender As Object, e As EventArgs)
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 20).ToString
         End If
     End Sub
 
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 200).ToString
         End If
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         Dim trk As Integer
         If Integer.TryParse(TextBox16.Text, trk) Then
             TextBox16.Text = (trk - 1000).ToString
@@ -1135,11 +1143,13 @@ Partial Public Class Ixrarix6108
 
         If Integer.TryParse(TextBox17.Text, pos) Then
             Label231.Text = "(not set)"
+            If pos > mDriveAxis(1).mMaxPos Then pos = mDriveAxis(1).mMaxPos
+            If pos < mDriveAxis(1).mMinPos Then pos = mDriveAxis(1).mMinPos
             mDriveAxis(1).SetPosition = pos
         End If
     End Sub
 
-    Private Sub TextBox17_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox17_TextChanged(sender As Object, e As EventArgs) Handles TextBox17.TextChanged
         Dim pos As Integer
         If Integer.TryParse(TextBox17.Text, pos) Then
             TextBox17.BackColor = System.Drawing.SystemColors.Window
