@@ -809,6 +809,9 @@ Partial Public Class Ixrarix6112
             ' The label shows "(not set)" until the next UpdateOperatorPanel writes the axis set
             ' position.
             Label131.Text = "(not set)"
+            ' The entry is clamped to MinPos..MaxPos, as SetPosition throws outside them.
+            If n > mDriveAxis(0).mMaxPos Then n = mDriveAxis(0).mMaxPos
+            If n < mDriveAxis(0).mMinPos Then n = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = n
         Else
             'Int32 conversion error. Do nothing.

@@ -931,6 +931,9 @@ Public Class Ixrarix6114
         ' refresh.
         If Integer.TryParse(TextBox16.Text, NewSP) = True Then
             Label131.Text = "(not set)"
+            ' The entry is clamped to MinPos..MaxPos, as SetPosition throws outside them.
+            If NewSP > mDriveAxis(0).mMaxPos Then NewSP = mDriveAxis(0).mMaxPos
+            If NewSP < mDriveAxis(0).mMinPos Then NewSP = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = NewSP
         End If
 

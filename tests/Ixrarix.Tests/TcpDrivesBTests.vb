@@ -173,7 +173,8 @@ Public Class TcpDrivesBTests
 
     ''' <summary>
     ''' Operator panel of a running drive: the panel tick stops it (Move is not held), the step
-    ''' buttons and Set give the next target, which the tick sends without moving.
+    ''' buttons and Set give the next target (clamped to the limits), which the tick sends without
+    ''' moving.
     ''' </summary>
     Private Shared Sub OperatorPanel(h As TestHost, d As RenmeRixler, Box As TextBox, Plus200 As Button, Minus20 As Button, SetButton As Button)
         d.DriveAxis(0).SetPosition = 500
@@ -189,6 +190,11 @@ Public Class TcpDrivesBTests
         SetButton.PerformClick()
         Assert.True(TestHost.WaitFor(Function() d.DriveAxis(0).SetPosition = 280))
         Assert.Equal(Stopped, h.Devices.GetPosition(Ip, d.BusAddress, 0))
+        ' An entry past MAX is taken as MAX.
+        Box.Text = "990"
+        Plus200.PerformClick()
+        SetButton.PerformClick()
+        Assert.True(TestHost.WaitFor(Function() d.DriveAxis(0).SetPosition = d.DriveAxis(0).MaxPos))
         d.Appearance = eAppearance.Hidden
     End Sub
 
