@@ -1,3 +1,5 @@
+Imports System.Xml
+
 ''' <summary>
 ''' The start as the example host runs it: RenmeRix.Initialize on the sample facility against the
 ''' device stand-in.
@@ -5,13 +7,29 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub SampleFacilityStartsEveryDeclaredDevice()
+    Public Sub SampleFacilityStartsEveryDeclaredDeviceAndTheHostPollsThem()
         Using h As New TestHost()
             Dim Declared As Integer = IxrarixTestFacility.ReadFromFile(h.Setup.FacilityPathName).DriveControllerDeclaration.Length
             Assert.Contains("Total DriveControllers declared: " & Declared.ToString & ", Initialized: " & Declared.ToString, h.LogText())
             For Each c As RenmeRixler In h.Rix.DriveControllers
-                If c.Model <> "IXRARIX6223SIM" Then Assert.True(h.Update(c, eDriveAction.GetStatus), c.Name)
+                ' The 6109 works through its panel buttons alone (it reports a setup panel).
+                If c.Model <> "IXRARIX6109" Then Assert.True(h.Update(c, eDriveAction.GetStatus), c.Name)
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownModelIsLoggedOnceAndTheRestStarts()
+        Using h As New TestHost(False, "TILT1", "CRANE1POS")
+            Dim FileName As String = h.Setup.FacilityPathName & ".xml"
+            Dim Doc As New XmlDocument
+            Doc.Load(FileName)
+            Doc.SelectSingleNode("//IxrarixDriveDeclaration[Name='CRANE1POS']/Model").InnerText = "IXRARIX9999"
+            Doc.Save(FileName)
+            h.Start()
+            Assert.Single(h.Log.Where(Function(l) l.Contains("Unknown drive controller model, check XML: IXRARIX9999")))
+            Assert.Contains("Total DriveControllers declared: 2, Initialized: 1", h.LogText())
+            Assert.NotNull(h.Device("TILT1"))
         End Using
     End Sub
 
