@@ -753,9 +753,9 @@ Public Class RenmeRix
             Me.AllEnvironmentVolumes.Clear()
             For i = 0 To Environment.Length - 1
                 Dim DriveController As RenmeRixler = Me.FindDriveControllerByName(Environment(i))
-                ' Each name in Environment must resolve among the initialized DriveControllers.
-                ' Controllers that failed initialization are not in that list.
-                Me.AllEnvironmentVolumes = DriveController.CollectCollisionBodies(Me.AllEnvironmentVolumes)
+                ' Names that do not resolve among the initialized DriveControllers (not declared,
+                ' or failed initialization) add no bodies.
+                If DriveController IsNot Nothing Then Me.AllEnvironmentVolumes = DriveController.CollectCollisionBodies(Me.AllEnvironmentVolumes)
             Next
             If Not Me.FixedCollisionBodies Is Nothing AndAlso Me.FixedCollisionBodies.Length > 0 Then
                 Me.AllEnvironmentVolumes.AddRange(Me.FixedCollisionBodies)
