@@ -170,6 +170,7 @@ Partial Class Ixrarix6103
                 Throw New Exception("XML-File DriveAxis Index mismatch.")
             End If
         Next
+        InitializeCollisionData(DriveSetup)
 
 
         '   Is the "polynom" config data found?
@@ -296,6 +297,7 @@ Partial Class Ixrarix6103
 #Region " Update Axis "
 
     Protected Overrides Sub UpdateAxisBasePoints(ByVal Mode As ePosMode)
+        mDriveAxis(0).AxisBasePoint = DeviceBasePoint + mDriveAxis(0).AxisOffset + (mDriveAxis(0).mCurrentPosition * mDriveAxis(0).GlobalDirection)
     End Sub
 
 #End Region

@@ -378,6 +378,7 @@ Public Class Ixrarix6117
                 Throw New System.Exception("XML-File DriveAxis Index mismatch.")
             End If
         Next i
+        InitializeCollisionData(DriveSetup)
 
         mHasCommunicationError = False
 
@@ -530,6 +531,7 @@ Public Class Ixrarix6117
                     DeviceMotorStop()
                     DeviceGetStatus(False)
             End Select
+            UpdateCollisionData()
 
             SupervisorTimer.Stop()
             stpw.Stop()
@@ -1059,11 +1061,7 @@ Public Class Ixrarix6117
 #End Region
 
     Protected Overrides Sub UpdateAxisBasePoints(Mode As ePosMode)
-
-    End Sub
-
-    Protected Overrides Sub UpdateCollisionBodies()
-
+        mDriveAxis(0).AxisBasePoint = DeviceBasePoint + mDriveAxis(0).AxisOffset + (mDriveAxis(0).mCurrentPosition * mDriveAxis(0).GlobalDirection)
     End Sub
 
     Private Sub TickTimer_Tick(sender As Object, e As EventArgs) Handles TickTimer.Tick
