@@ -416,10 +416,9 @@ Public Class IxrarixDriveAxis
             Return CInt(mAccountedMilliseconds \ 1000)
         End Get
         Set(value As Integer)
-            ' The value is in seconds. 1000 * value is computed as Integer, so a value above
-            ' 2147483 raises OverflowException. Reset also stops the stopwatch, so timing
-            ' resumes only when it is started again.
-            mAccountedMilliseconds = 1000 * value
+            ' The value is in seconds, kept as milliseconds in a Long. Reset also stops the
+            ' stopwatch, so timing resumes only when it is started again.
+            mAccountedMilliseconds = 1000L * value
             OperatingStopwatch.Reset()
         End Set
     End Property

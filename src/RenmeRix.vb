@@ -534,7 +534,7 @@ Public Class RenmeRix
         Dim textIn As StreamReader = Nothing
         Try
             Dim FileLine As String
-            Dim Fields() As String
+            Dim Separator As Integer
             Dim OprtCounter As Integer
 
             ' A missing OperatingDuration.dat also ends up in the catch below. The file must
@@ -545,16 +545,12 @@ Public Class RenmeRix
                 FileLine = textIn.ReadLine
                 If FileLine Is Nothing Then Exit Do
                 If FileLine = "" Then Continue Do
-                ' Each line reads "<Ident> $<count>", for example "IXRARIX6103:123.0 $4500". Lines
-                ' without exactly two space-separated fields, or with a non-integer count, are
-                ' skipped. A duplicate Ident makes Add throw, which is reported as
-                ' InvalidDataException.
-                Fields = FileLine.Split(CChar(" "))
-                If Fields.Length = 2 Then
-                    If Integer.TryParse(Fields(1).Substring(1), OprtCounter) Then   'Substring removes the $ from the beginning
-                        Me.OperatingDurations.Add(Fields(0), OprtCounter)
-                    End If
-                End If
+                ' Each line reads "<Ident> $<count>", for example "IXRARIX6103:123.0 $4500"; the
+                ' Ident may hold spaces (the 6105D serial does). A line without " $" and an integer
+                ' count, and a duplicate Ident (Add throws), are reported as InvalidDataException.
+                Separator = FileLine.LastIndexOf(" $")
+                If Separator < 0 OrElse Not Integer.TryParse(FileLine.Substring(Separator + 2), OprtCounter) Then Throw New FormatException("Malformed line: " & FileLine)
+                Me.OperatingDurations.Add(FileLine.Substring(0, Separator), OprtCounter)
             Loop
             textIn.Close()
         Catch ex As Exception
@@ -1168,14 +1164,15 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' The timer is stopped first so no further periodic save starts, then the counters are saved
-    ''' one last time.
+    ''' one last time. Without the timer Initialize did not load the counters, and the file is
+    ''' left as it is.
     ''' </summary>
     Public Sub Dispose()
         If Me.OperatingDurationTimer IsNot Nothing Then
             Me.OperatingDurationTimer.Change(-1, -1)
             Me.OperatingDurationTimer.Dispose()
+            Me.OperatingDurationCallback(Nothing)
         End If
-        Me.OperatingDurationCallback(Nothing)
     End Sub
 
 End Class
