@@ -33,10 +33,10 @@ Public Class IxrarixTestFacility
 
 
     ''' <summary>
-    ''' The ".xml" extension is appended to Filename. Any failure is shown in a message box and
-    ''' yields Nothing, so callers must check the result.
+    ''' The ".xml" extension is appended to Filename. Any failure yields Nothing, with its reason
+    ''' in errs, so callers must check the result.
     ''' </summary>
-    Public Shared Function ReadFromFile(Filename As String) As IxrarixTestFacility
+    Public Shared Function ReadFromFile(Filename As String, Optional ByRef errs As String = "") As IxrarixTestFacility
         Try
             Dim DriveFile As New StreamReader(Filename & ".xml")
             Dim Deserializer As New XmlSerializer(GetType(IxrarixTestFacility))
@@ -48,7 +48,7 @@ Public Class IxrarixTestFacility
             If ex.InnerException IsNot Nothing Then
                 InnerMessage = vbCrLf & ex.InnerException.Message
             End If
-            MsgBox("Datei " & Filename & " konnte nicht gelesen werden." & vbCrLf & ex.Message & InnerMessage, vbCritical)
+            errs = "Datei " & Filename & " konnte nicht gelesen werden." & vbCrLf & ex.Message & InnerMessage
             Return Nothing
         End Try
     End Function

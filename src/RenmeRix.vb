@@ -117,11 +117,15 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' Moves the controller into a new modal, topmost dialog whose client area is sized to the
-    ''' controller. It shows the setup panel appearance.
+    ''' controller. It shows the setup panel appearance. When the dialog is closed the controller
+    ''' goes back to its previous parent, location and appearance, so the host can poll it again.
     ''' </summary>
     Public Sub ShowDiagDialog(ByVal DiagController As RenmeRixler, ByVal StartPosition As FormStartPosition)
 
         DebugDlg = New DebugDialog
+        Dim PreviousAppearance As eAppearance = DiagController.Appearance
+        Dim PreviousParent As Control = CType(DiagController, Control).Parent
+        Dim PreviousLocation As Point = CType(DiagController, Control).Location
 
         DiagController.Appearance = eAppearance.SetupPanel
         DebugDlg.Controls.Add(DiagController)
@@ -132,6 +136,10 @@ Public Class RenmeRix
         DebugDlg.StartPosition = StartPosition
         DebugDlg.TopMost = True
         DebugDlg.ShowDialog()
+
+        If PreviousParent IsNot Nothing Then PreviousParent.Controls.Add(CType(DiagController, Control))
+        CType(DiagController, Control).Location = PreviousLocation
+        DiagController.Appearance = PreviousAppearance
 
     End Sub
 
@@ -169,9 +177,9 @@ Public Class RenmeRix
         IxrarixDriveServices.LogPath = Me.DriveControlSetup.LogPath
 
         Me.DriveControllersPreliminary.Clear()
-        TestFacility = IxrarixTestFacility.ReadFromFile(Me.DriveControlSetup.FacilityPathName) 'Reading facility file also declares all devices
+        TestFacility = IxrarixTestFacility.ReadFromFile(Me.DriveControlSetup.FacilityPathName, ErrStr) 'Reading facility file also declares all devices
         If TestFacility Is Nothing Then
-            Me.LogFeedForward(3, "6200", "Facility file " & Me.DriveControlSetup.FacilityPathName & ".xml could not be read.")
+            Me.LogFeedForward(3, "6200", ErrStr)
             Exit Sub
         End If
         ' Starts ControlDevices as an empty array, so each ReDim Preserve below grows it by
@@ -667,12 +675,20 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' Rewrites the whole file (append False) from the dictionary. Only axes that existed at
-    ''' Initialize have a key. Any others are logged and not stored.
+    ''' Initialize have a key. Any others are logged and not stored. It runs on a thread-pool
+    ''' thread, where an exception would end the process, so a file that cannot be opened is
+    ''' logged and tried again on the next tick.
     ''' </summary>
     Private Sub OperatingDurationCallback(ByVal state As Object)
 
-        Dim TextOut As New StreamWriter(DriveControlSetup.MonitoringPath & "OperatingDuration.dat", False)
+        Dim TextOut As StreamWriter
         Dim Ident As String
+        Try
+            TextOut = New StreamWriter(DriveControlSetup.MonitoringPath & "OperatingDuration.dat", False)
+        Catch ex As Exception
+            Me.LogFeedForward(3, "6200", "Operating durations could not be saved: " & ex.Message)
+            Exit Sub
+        End Try
 
         For i = 0 To Me.DriveControllers.Count - 1
             For j = 0 To Me.DriveControllers(i).DriveAxis.Count - 1
