@@ -5,15 +5,19 @@
 Public Class ServicesTests
 
     ''' <summary>
-    ''' One host update of a bridge after fresh positions from the 6113 units; the pause lets the
-    ''' update worker complete before the next request.
+    ''' One host update of bridge BRn after fresh positions from its 6113 unit CRANEnPOS.
     ''' </summary>
     Private Shared Sub CraneTick(h As TestHost, Bridge As RenmeRixler, Action As eDriveAction)
-        For Each n In {"CRANE1POS", "CRANE2POS", "CRANE3POS"}
-            If h.Device(n) IsNot Nothing Then Assert.True(h.Update(h.Device(n), eDriveAction.GetStatus))
-        Next
+        Assert.True(h.Update(h.Device("CRANE" & Bridge.Name.Substring(2) & "POS"), eDriveAction.GetStatus))
         Assert.True(h.Update(Bridge, Action))
-        TestHost.WaitFor(Function() False, 30)
+    End Sub
+
+    ''' <summary>
+    ''' The update after StopMoving ends the sequence, and with it the bridge's dead-man timer.
+    ''' </summary>
+    Private Shared Sub StopBridge(h As TestHost, Bridge As RenmeRixler)
+        CraneTick(h, Bridge, eDriveAction.StopMoving)
+        CraneTick(h, Bridge, eDriveAction.GetStatus)
     End Sub
 
     Private Shared Sub MoveBridge(h As TestHost, Bridge As RenmeRixler, Target As Integer, Ticks As Integer)
@@ -23,22 +27,6 @@ Public Class ServicesTests
             CraneTick(h, Bridge, eDriveAction.ContinueMove)
         Next
     End Sub
-
-    ''' <summary>
-    ''' Moves axis 0 of a line drive with StartMove and ContinueMove until it has arrived.
-    ''' </summary>
-    Private Shared Function MoveDrive(h As TestHost, c As RenmeRixler, Target As Integer) As Boolean
-        c.DriveAxis(0).SetPosition = Target
-        Dim Action As eDriveAction = eDriveAction.StartMove
-        For i = 1 To 100
-            If Not h.Update(c, Action) Then Return False
-            TestHost.WaitFor(Function() False, 30)
-            Action = eDriveAction.ContinueMove
-            If c.DriveAxis(0).DestinationReached AndAlso Not c.DriveAxis(0).IsMoving Then Return True
-            Threading.Thread.Sleep(70)
-        Next
-        Return False
-    End Function
 
     ''' <summary>
     ''' Initializes a second RenmeRix on the host's files, as a restart of the host does.
@@ -73,21 +61,29 @@ Public Class ServicesTests
                 CraneTick(h, b, eDriveAction.GetStatus)
             Next
 
-            ' BR3 (at 15000, body -500..500) runs for X 0 and stops in front of the wall at X -100..0.
-            MoveBridge(h, br3, 0, 30)
+            ' BR3 (at 10000, body -500..500) runs for X 0 and stops in front of the wall at X -100..0.
+            MoveBridge(h, br3, 0, 25)
             Assert.InRange(br3.DriveAxis(0).CurrentPosition, 500, 1200)
             Assert.True(br3.DriveAxis(0).StopCollision)
             Assert.Contains("BR3:0Bridge3 FACILITYWall CollisionStop", Hits)
 
-            ' BR1 (at 25000) has a target of its own, so its body is a moving one: BR2 (at 20000)
-            ' sets out for 24500 and waits short of it.
-            br1.DriveAxis(0).SetPosition = 40000
-            CraneTick(h, br1, eDriveAction.GetStatus)
-            MoveBridge(h, br2, 24500, 12)
-            Assert.InRange(br2.DriveAxis(0).CurrentPosition, 21000, 23999)
-            Assert.True(br2.DriveAxis(0).CollisionWait)
+            ' BR1 (at 30000) and BR2 (at 20000) set out towards each other, each for less than the
+            ' OEM limit of 5000: both wait for the other's moving body short of their targets.
+            br1.DriveAxis(0).SetPosition = 25500
+            br2.DriveAxis(0).SetPosition = 24500
+            CraneTick(h, br1, eDriveAction.StartMove)
+            CraneTick(h, br2, eDriveAction.StartMove)
+            For i = 1 To 20
+                CraneTick(h, br1, eDriveAction.ContinueMove)
+                CraneTick(h, br2, eDriveAction.ContinueMove)
+            Next
+            Assert.True(br1.DriveAxis(0).CurrentPosition - br2.DriveAxis(0).CurrentPosition > 1000)
+            Assert.True(br1.DriveAxis(0).CollisionWait AndAlso br2.DriveAxis(0).CollisionWait)
             Assert.Contains("BR2:0Bridge2 BR1:0Bridge1 CollisionWait", Hits)
-            Assert.DoesNotContain(Hits, Function(x) x.StartsWith("BR2") AndAlso Not x.EndsWith("CollisionWait"))
+            Assert.Contains("BR1:0Bridge1 BR2:0Bridge2 CollisionWait", Hits)
+            Assert.DoesNotContain(Hits, Function(x) Not x.StartsWith("BR3") AndAlso Not x.EndsWith("CollisionWait"))
+            StopBridge(h, br1)
+            StopBridge(h, br2)
         End Using
     End Sub
 
@@ -101,13 +97,16 @@ Public Class ServicesTests
             CraneTick(h, br1, eDriveAction.GetStatus)
             CraneTick(h, br2, eDriveAction.GetStatus)
 
-            ' BR2 (at 20000) sets out for 35000, more than the limit of 5000, while BR1 (at 25000)
-            ' is on its way: BR2 waits once it is within 5000 of BR1, before any body touches.
+            ' BR1 comes down from 30000 to 24000, then gets a new target: it is on its way again.
+            MoveBridge(h, br1, 24000, 30)
+            Assert.InRange(br1.DriveAxis(0).CurrentPosition, 23950, 24050)
             br1.DriveAxis(0).SetPosition = 40000
             CraneTick(h, br1, eDriveAction.GetStatus)
-            MoveBridge(h, br2, 35000, 8)
-            Dim Held As Integer = br2.DriveAxis(0).CurrentPosition
-            Assert.InRange(Held, 20001, 22000)
+
+            ' BR2 (at 20000, within 5000 of BR1) sets out for 30000, more than the limit of 5000:
+            ' it waits, though no body touches.
+            MoveBridge(h, br2, 30000, 4)
+            Assert.Equal(20000, br2.DriveAxis(0).CurrentPosition)
             Assert.True(br2.DriveAxis(0).CollisionWait)
             Assert.Equal(0, br2.DeviceErrorBits)
             Assert.Equal(0, Hits)
@@ -118,7 +117,8 @@ Public Class ServicesTests
             For i = 1 To 6
                 CraneTick(h, br2, eDriveAction.ContinueMove)
             Next
-            Assert.True(br2.DriveAxis(0).CurrentPosition > Held + 500)
+            Assert.True(br2.DriveAxis(0).CurrentPosition > 20500)
+            StopBridge(h, br2)
         End Using
     End Sub
 
@@ -127,7 +127,7 @@ Public Class ServicesTests
         Using h As New TestHost("TILT1", "CARR1")
             Dim Carr = h.Device("CARR1"), Tilt = h.Device("TILT1")
             Assert.Same(Tilt, Carr.DriveAxis(0).MountedDevices.Single)
-            Assert.True(MoveDrive(h, Carr, 300))
+            Assert.True(h.MoveTo(Carr, 0, 300))
 
             ' The carriage (-200..200) and the tilt head on it (-100..100), both moved by 300 in X.
             Dim Bodies As List(Of IxrarixNamedVolume) = Carr.CollectCollisionBodies(New List(Of IxrarixNamedVolume))
@@ -147,7 +147,7 @@ Public Class ServicesTests
 
             ' Three seconds of travel at 100 units per second are counted.
             Dim Rot = h.Device("ROT1")
-            Assert.True(MoveDrive(h, Rot, 300))
+            Assert.True(h.MoveTo(Rot, 0, 300))
             Assert.InRange(Rot.DriveAxis(0).OperatingDuration, 3000002, 3000005)
             Dim Counted As Integer = Rot.DriveAxis(0).OperatingDuration
 
