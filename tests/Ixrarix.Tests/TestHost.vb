@@ -124,11 +124,15 @@ Friend Class TestHost
             n = Me.Updates(c)
         End SyncLock
         If Not c.UpdateDrive(Action) Then Return False
-        Return WaitFor(Function()
-                           SyncLock Me.Updates
-                               Return Me.Updates(c) > n
-                           End SyncLock
-                       End Function)
+        Dim Seen As Boolean = WaitFor(Function()
+                                          SyncLock Me.Updates
+                                              Return Me.Updates(c) > n
+                                          End SyncLock
+                                      End Function)
+        ' The devices raise the event inside their BackgroundWorker; its completion arrives through
+        ' the message loop, and until then a further UpdateDrive is taken as folded into the pass.
+        WaitFor(Function() False, 30)
+        Return Seen
     End Function
 
     ''' <summary>
@@ -152,6 +156,8 @@ Friend Class TestHost
         Catch
         End Try
         For Each c As RenmeRixler In Me.Rix.DriveControllersPreliminary
+            ' Hidden stops a shown panel's timer, which would go on polling the stopped stand-in.
+            c.Appearance = eAppearance.Hidden
             CType(c, Control).Dispose()
         Next
         Me.MainForm.Dispose()
