@@ -34,7 +34,10 @@ Friend Class Drive
     Private ReadOnly N As Integer, Speed As Double, Wide As Boolean, EnaBit As Integer
     Private Rec As String
     Private ReadOnly Pos(1), Tgt(1), Rate(1) As Double, Moving(1) As Boolean, Jog(1) As Integer
-    Private Deadman As Integer, Last As Double
+    Private Last As Double
+    ' Last GSTS dead-man counter; status bits XORed onto the two status bytes (high byte = first) of the
+    ' one-axis drives that send two (6103, 6106, 6107, 6112, 6117): a switch, jam or overtime bit set, drive enable dropped.
+    Public Deadman, Toggle As Integer
 
     Public Sub New(owner As StandIn, model As String, ip As String, bus As String, axes As Integer)
         MyBase.New(owner, model, ip, bus)
@@ -66,6 +69,11 @@ Friend Class Drive
     Private Function Base(a As Integer) As Integer
         Return If(Wide, 26, 12) + 26 * a
     End Function
+
+    ' Byte i of the config record (as WRCF would write it).
+    Public Sub SetConfigByte(i As Integer, v As Byte)
+        Rec = Put(Rec, 2 * i, v.ToString("X2"))
+    End Sub
 
     Private Function Field(a As Integer, k As Integer) As Integer
         Return Convert.ToInt16(Rec.Substring(Base(a) + 4 * k, 4), 16)
@@ -142,7 +150,7 @@ Friend Class Drive
                         Return Status(0)
                     Case Else
                         Dim s = Status(0)
-                        Return s.Substring(0, 2) & "00" & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
+                        Return ((Hex(s.Substring(0, 2)) << 8) Xor Toggle).ToString("X4") & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
                 End Select
             Case "SPOS"
                 If par.Length < 4 * N Then Return "ERR:PARM"
@@ -163,6 +171,8 @@ Friend Class Drive
                 Dim p = par.TrimStart("!"c), a = 0
                 If p.Length = 4 Then a = Math.Min(N, Math.Max(1, Hex(p.Substring(0, 2)))) - 1 : p = p.Substring(2)
                 Jog(a) = Convert.ToSByte(p, 16) : Moving(a) = False
+                ' Direct drive runs the motor: the user direction byte FF (6106, 6107, 6117) reverses it.
+                If Kind <> "6103" AndAlso Wide AndAlso Rec.Substring(20, 2) = "FF" Then Jog(a) = -Jog(a)
                 Return "OK"
             Case "GMDV"
                 If Kind = "6107" OrElse Kind = "6117" Then Return "00" & Raw(0) & H4(Pos(0)) & H4(Pos(0))

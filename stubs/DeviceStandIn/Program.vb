@@ -10,7 +10,7 @@ Module Program
         For Each e In s.Endpoints
             Console.WriteLine(e)
         Next
-        Console.WriteLine("ready; commands: in <ip> <hex> | pulse <ip> <hex> | fault <ip> <unit> <code> | silent <ip> <bus> on|off | tension <ip> <bus> <hexbits> | quit")
+        Console.WriteLine("ready; commands: in <ip> <hex> | pulse <ip> <hex> | fault <ip> <unit> <code> | silent <ip> <bus> on|off | tension <ip> <bus> <hexbits> | status <ip> <bus> <hexbits> | quit")
         Do
             Dim l = Console.ReadLine()
             If l Is Nothing OrElse l.Trim() = "quit" Then Exit Do
@@ -23,6 +23,7 @@ Module Program
                     Case "fault" : s.SetInverterFault(p(1), Byte.Parse(p(2)), UShort.Parse(p(3)))
                     Case "silent" : s.SetSilent(p(1), If(p.Length > 3, p(2), ""), p.Last() = "on")
                     Case "tension" : s.SetTensionerError(p(1), p(2), Convert.ToUInt16(p(3), 16))
+                    Case "status" : s.SetDriveStatusBits(p(1), p(2), Convert.ToUInt16(p(3), 16))
                     Case Else : Console.WriteLine("unknown command")
                 End Select
             Catch ex As Exception

@@ -71,6 +71,21 @@ Public Class StandIn
         SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Tensioner).Err = errorBits : End SyncLock
     End Sub
 
+    ' Drive status bits XORed onto the computed ones (see Drive.Toggle), e.g. &H0400 switch 1, &H0001 jam, &H1000 drive enable off.
+    Public Sub SetDriveStatusBits(ip As String, busAddress As String, toggle As UShort)
+        SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Drive).Toggle = toggle : End SyncLock
+    End Sub
+
+    ' Byte i of a drive's config record, e.g. 1 = feature bits, 10 = user direction (6106/6107).
+    Public Sub SetDriveConfigByte(ip As String, busAddress As String, i As Integer, value As Byte)
+        SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Drive).SetConfigByte(i, value) : End SyncLock
+    End Sub
+
+    ' The dead-man counter of the drive's last GSTS.
+    Public Function GetDeadmanCounter(ip As String, busAddress As String) As Integer
+        SyncLock Lk : Return DirectCast(Line(ip & "|" & busAddress), Drive).Deadman : End SyncLock
+    End Function
+
     ' Drive position (device units), 6113 axis position (mm) or, with the unit id as bus address, winch position (mm).
     Public Function GetPosition(ip As String, busAddress As String, axis As Integer) As Integer
         SyncLock Lk
