@@ -89,8 +89,7 @@ Partial Class Ixrarix6103
 
     Public Overrides Property Appearance() As eAppearance
         Get
-            ' Operator and status appearance differ only by Button10.Enabled. Setting StatusPanel
-            ' only stops the timer and changes no panel.
+            ' Operator and status appearance differ only by Button10.Enabled.
             If Panel1.Visible Then Return eAppearance.SetupPanel
             If Panel2.Visible Then
                 If Button10.Enabled Then
@@ -105,6 +104,7 @@ Partial Class Ixrarix6103
             If value = eAppearance.OperatorPanel Then
                 Panel2.Show()
                 Panel1.Hide()
+                Button10.Enabled = True
                 TickTimer.Start()
             ElseIf value = eAppearance.SetupPanel Then
                 Panel2.Hide()
@@ -116,6 +116,9 @@ Partial Class Ixrarix6103
                 TickTimer.Stop()
             Else
                 '   StatusPanel
+                Panel2.Show()
+                Panel1.Hide()
+                Button10.Enabled = False
                 TickTimer.Stop()
             End If
         End Set
@@ -463,11 +466,11 @@ Partial Class Ixrarix6103
         TextBox8.Text = dummyw.ToString
 
         If MustUsePolynomScaling Then
-            ' there are raw pot values as min and max
+            ' there are raw pot values as min and max, with the buffer that Write takes off again
             dummyw = Short.Parse(ans.Substring(26, 4), Globalization.NumberStyles.AllowHexSpecifier)
-            TextBox9.Text = CInt(dummyw)
+            TextBox9.Text = CInt(dummyw) + 50
             dummyw = Short.Parse(ans.Substring(30, 4), Globalization.NumberStyles.AllowHexSpecifier)
-            TextBox10.Text = CInt(dummyw)
+            TextBox10.Text = CInt(dummyw) - 50
             dummyw = Short.Parse(ans.Substring(34, 4), Globalization.NumberStyles.AllowHexSpecifier)
             TextBox11.Text = CInt(dummyw)
 
@@ -897,12 +900,23 @@ Partial Class Ixrarix6103
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim s As String
         s = IxrarixDriveServices.GetTbkString(Me)
+        If s = "" Then Log(eLogLevel.Warning, "No TBK backup found." & vbNewLine) : Exit Sub
 
         Dim hfb As Byte
         Dim minp As Short
 
-        s = s.Substring(12)
-
+        ' The backup starts with Model & Serial & ":"; the rest has the RDCF offsets. The limits
+        ' are shown with the buffer that Write takes off again.
+        s = s.Substring(mModel.Length + mSerial.Length + 1)
+        hfb = Byte.Parse(s.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier)
+        TextBox13.Text = hfb.ToString
+        TextBox6.Text = Short.Parse(s.Substring(18, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox8.Text = Short.Parse(s.Substring(22, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        minp = Short.Parse(s.Substring(26, 4), Globalization.NumberStyles.AllowHexSpecifier)
+        TextBox9.Text = (minp + 50).ToString
+        TextBox10.Text = (Short.Parse(s.Substring(30, 4), Globalization.NumberStyles.AllowHexSpecifier) - 50).ToString
+        TextBox11.Text = Short.Parse(s.Substring(34, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString
+        TextBox12.Text = Byte.Parse(s.Substring(38, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
