@@ -75,6 +75,7 @@ Partial Friend Class Ixrarix6106
             If value = eAppearance.OperatorPanel Then
                 Panel2.Show()
                 Panel1.Hide()
+                Button10.Enabled = True
                 TickTimer.Start()
             ElseIf value = eAppearance.SetupPanel Then
                 Panel2.Hide()
@@ -85,7 +86,10 @@ Partial Friend Class Ixrarix6106
                 Panel2.Hide()
                 TickTimer.Stop()
             Else
-                ' Other values only stop the timer and leave panel visibility unchanged.
+                ' StatusPanel: the operator panel without its Move button, polled by the host.
+                Panel2.Show()
+                Panel1.Hide()
+                Button10.Enabled = False
                 TickTimer.Stop()
             End If
         End Set
@@ -492,10 +496,10 @@ Partial Friend Class Ixrarix6106
             Tmp2 = CType(Byte.Parse(RemoteAnswer.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier), Byte)
             ' A jam is reported only when feature bit &H10 is set.
             If ((Tmp2 And 1) <> 0) AndAlso ((mFeatureBits And &H10) <> 0) Then mDriveAxis(0).mStopJam = True Else mDriveAxis(0).mStopJam = False
-            ' This only clears the over-temperature error. A set bit leaves the error bits
-            ' unchanged here.
             If (Tmp2 And 2) = 0 Then
                 Me.ClearDeviceError(eErrorBits.ErrOvrTemp)
+            Else
+                Me.SetDeviceError(eErrorBits.ErrOvrTemp)
             End If
 
             ' Positions are four hex digits read as a signed 16-bit value; for example, "FF38"
@@ -800,8 +804,11 @@ Partial Friend Class Ixrarix6106
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        ' With the first 12 characters dropped, the offsets below match those of the RDCF answer.
-        Dim tbk As String = IxrarixDriveServices.GetTbkString(Me).Substring(12)
+        ' With the prefix Model & Serial & ":" dropped, the offsets below match those of the RDCF
+        ' answer.
+        Dim tbk As String = IxrarixDriveServices.GetTbkString(Me)
+        If tbk = "" Then Log(eErrorLevels.error, "No TBK backup found." & vbNewLine) : Exit Sub
+        tbk = tbk.Substring(mModel.Length + mSerial.Length + 1)
 
         TextBox1.Text = (CType(Byte.Parse(tbk.Substring(12, 2), Globalization.NumberStyles.AllowHexSpecifier), Byte)).ToString
         TextBox2.Text = (CType(Byte.Parse(tbk.Substring(14, 2), Globalization.NumberStyles.AllowHexSpecifier), Byte)).ToString
