@@ -19,7 +19,7 @@ Public Class Ixrarix6107
     Private StopSwitchElongationFlag As Boolean = False
     Private WithEvents TickTimer As New Timer
     Private WithEvents SupervisorTimer As New Timer
-    Private WithEvents StopSwitchElongationTimer As New Timer
+    Private WithEvents StopSwitchElongationTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As System.ComponentModel.BackgroundWorker
     Private stpw As New Stopwatch
     Private RequestedAction As eDriveAction
@@ -111,9 +111,11 @@ Public Class Ixrarix6107
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' The first 12 chars of the TBK string are dropped. The rest uses the RDCF offsets and is
-        ' shown in decimal, e.g. "FFFB" shows as -5.
-        Dim HexTbk As String = IxrarixDriveServices.GetTbkString(Me).Substring(12)
+        ' The prefix Model & Serial & ":" of the TBK string is dropped. The rest uses the RDCF
+        ' offsets and is shown in decimal, e.g. "FFFB" shows as -5.
+        Dim HexTbk As String = IxrarixDriveServices.GetTbkString(Me)
+        If HexTbk = "" Then Log(eLogType.Warning, "No TBK backup found." & vbCrLf) : Exit Sub
+        HexTbk = HexTbk.Substring(mModel.Length + mSerial.Length + 1)
         Dim b As Byte = Byte.Parse(HexTbk.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier)
         Dim s As Short
         TextBox13.Text = b.ToString
@@ -174,15 +176,15 @@ Public Class Ixrarix6107
         ' Exact, case-sensitive match. Cancel returns an empty string, and anything other than MIN
         ' or MAX sends no command.
         If Dir = "MIN" Then
-            ' Only mSetupDirection 0 or 255 produce a command.
+            ' Only mSetupDirection 0 or 255 produce a command; 255 reverses the motor.
             If mSetupDirection = 255 Then
-                Cmd = "DGMR!!F8"
+                Cmd = "DGMR!!08"
             ElseIf mSetupDirection = 0 Then
                 Cmd = "DGMR!!F8"
             End If
         ElseIf Dir = "MAX" Then
             If mSetupDirection = 255 Then
-                Cmd = "DGMR!!08"
+                Cmd = "DGMR!!F8"
             ElseIf mSetupDirection = 0 Then
                 Cmd = "DGMR!!08"
             End If
@@ -258,6 +260,7 @@ Public Class Ixrarix6107
             If value = eAppearance.OperatorPanel Then
                 Panel2.Show()
                 Panel1.Hide()
+                IxrarixDeadmanButton1.Enabled = True
                 TickTimer.Start()
             ElseIf value = eAppearance.SetupPanel Then
                 Panel2.Hide()
@@ -268,8 +271,10 @@ Public Class Ixrarix6107
                 Panel2.Hide()
                 TickTimer.Stop()
             Else
-                ' Any other value, including StatusPanel, only stops polling and leaves panel
-                ' visibility unchanged.
+                ' StatusPanel: the operator panel without its deadman button, polled by the host.
+                Panel2.Show()
+                Panel1.Hide()
+                IxrarixDeadmanButton1.Enabled = False
                 TickTimer.Stop()
             End If
         End Set
@@ -509,6 +514,7 @@ Public Class Ixrarix6107
 
         UserScl = Short.Parse(Ansx.Substring(2 * 8, 4), Globalization.NumberStyles.AllowHexSpecifier)
         UserDir = Byte.Parse(Ansx.Substring(2 * 10, 2), Globalization.NumberStyles.AllowHexSpecifier)
+        mSetupDirection = UserDir
         UserOfs = Short.Parse(Ansx.Substring(2 * 11, 4), Globalization.NumberStyles.AllowHexSpecifier)
 
         LastRdcfAnswer = Ansx
@@ -849,9 +855,11 @@ Public Class Ixrarix6107
     Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         Dim p As Integer
         ' Unparsable text leaves the set point unchanged. The label shows "(not set)" until the
-        ' next panel update.
+        ' next panel update. The entry is clamped to MinPos..MaxPos.
         If Integer.TryParse(TextBox14.Text, p) Then
             Label131.Text = "(not set)"
+            If p > mDriveAxis(0).mMaxPos Then p = mDriveAxis(0).mMaxPos
+            If p < mDriveAxis(0).mMinPos Then p = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = p
         End If
     End Sub
@@ -949,7 +957,7 @@ Public Class Ixrarix6107
     ''' <summary>
     ''' Ends the 5 s hold started by a limit-switch edge.
     ''' </summary>
-    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Tick
+    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
         StopSwitchElongationTimer.Stop()
         StopSwitchElongationFlag = False
     End Sub
