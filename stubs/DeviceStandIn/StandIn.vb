@@ -71,9 +71,14 @@ Public Class StandIn
         SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Tensioner).Err = errorBits : End SyncLock
     End Sub
 
-    ' Drive status bits XORed onto the computed ones (see Drive.Toggle), e.g. &H0400 switch 1, &H0001 jam, &H1000 drive enable off.
-    Public Sub SetDriveStatusBits(ip As String, busAddress As String, toggle As UShort)
-        SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Drive).Toggle = toggle : End SyncLock
+    ' Output bits the library last handed to a 6113 crane position unit.
+    Public Function GetCraneOutputs(ip As String, busAddress As String) As Integer
+        SyncLock Lk : Return DirectCast(Line(ip & "|" & busAddress), PosUnit).Outputs : End SyncLock
+    End Function
+
+    ' Status bits a TCP line drive's axis reports toggled (see Drive.Flags); 0 = as computed.
+    Public Sub SetDriveFlags(ip As String, busAddress As String, axis As Integer, bits As Integer)
+        SyncLock Lk : DirectCast(Line(ip & "|" & busAddress), Drive).Flags(axis) = bits : End SyncLock
     End Sub
 
     ' Byte i of a drive's config record, e.g. 1 = feature bits, 10 = user direction (6106/6107).
@@ -148,7 +153,7 @@ Public Class StandIn
                     For u = 0 To If(model = "6105D", 1, 0)
                         Dim id = Byte.Parse(Cfg(data, "MODBUSADR" & u))
                         Dim park = If(u < axes.Count, Val(Txt(axes(u), "ParkPosition")), 0)
-                        Units(ip & "|" & id) = New Inverter(Me, ip, id, Path.Combine(configPath, Cfg(data, "FUPARAMS" & u)), CInt(park))
+                        Units(ip & "|" & id) = New Inverter(Me, ip, id, Path.Combine(configPath, Cfg(data, "FUPARAMS" & u)), CInt(park)) With {.Ports = Setting("Inverter", model, "Ports")}
                     Next
                 Case "6221", "6222", "6223"
                     For Each role In {"WEBIO1IP", "WEBIO2IP"}
@@ -177,7 +182,7 @@ Public Class StandIn
         Next
         For Each ip In Units.Values.Select(Function(x) x.Ip).Distinct()
             Dim ids = "Modbus units " & String.Join(" ", Units.Values.Where(Function(x) x.Ip = ip).Select(Function(x) x.Unit.ToString()))
-            If Not lineIps.Contains(ip) Then Serve(ip, 8000, AddressOf ModbusSession, ids)
+            If Not lineIps.Contains(ip) AndAlso Units.Values.First(Function(x) x.Ip = ip).Ports.Contains("8000") Then Serve(ip, 8000, AddressOf ModbusSession, ids)
             Serve(ip, 8008, AddressOf ModbusSession, ids)
         Next
         For Each m In Modules.Values

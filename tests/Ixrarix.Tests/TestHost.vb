@@ -124,15 +124,15 @@ Friend Class TestHost
             n = Me.Updates(c)
         End SyncLock
         If Not c.UpdateDrive(Action) Then Return False
-        Dim Seen As Boolean = WaitFor(Function()
+        Dim Done As Boolean = WaitFor(Function()
                                           SyncLock Me.Updates
                                               Return Me.Updates(c) > n
                                           End SyncLock
                                       End Function)
-        ' The devices raise the event inside their BackgroundWorker; its completion arrives through
-        ' the message loop, and until then a further UpdateDrive is taken as folded into the pass.
+        ' As between a host's timer ticks, the message loop runs once more, so the device's
+        ' worker completes before the next update is asked for.
         WaitFor(Function() False, 30)
-        Return Seen
+        Return Done
     End Function
 
     ''' <summary>
