@@ -34,7 +34,9 @@ Friend Class Drive
     Private ReadOnly N As Integer, Speed As Double, Wide As Boolean, EnaBit As Integer
     Private Rec As String
     Private ReadOnly Pos(1), Tgt(1), Rate(1) As Double, Moving(1) As Boolean, Jog(1) As Integer
-    Private Deadman As Integer, Last As Double
+    Private Last As Double
+    ' The dead-man counter of the last GSTS.
+    Public Deadman As Integer
     ' Status bits of axis a the drive's inputs toggle (a limit switch, jam or error bit set, the
     ' drive-enable bit cleared); bits 8-15 go to the second status byte of the one-axis layouts.
     Public Flags(1) As Integer
@@ -69,6 +71,11 @@ Friend Class Drive
     Private Function Base(a As Integer) As Integer
         Return If(Wide, 26, 12) + 26 * a
     End Function
+
+    ' Byte i of the config record (as WRCF would write it).
+    Public Sub SetConfigByte(i As Integer, v As Byte)
+        Rec = Put(Rec, 2 * i, v.ToString("X2"))
+    End Sub
 
     Private Function Field(a As Integer, k As Integer) As Integer
         Return Convert.ToInt16(Rec.Substring(Base(a) + 4 * k, 4), 16)
@@ -172,6 +179,8 @@ Friend Class Drive
                 ' 6108 form !!aadd: axis aa, dd a direction flag (FF toward Min, 00 toward Max), a run to the end.
                 If p.Length = 4 Then a = Math.Min(N, Math.Max(1, Hex(p.Substring(0, 2)))) - 1 : p = If(p.Substring(2) = "00", "40", "C0")
                 Jog(a) = Convert.ToSByte(p, 16) : Moving(a) = False
+                ' Direct drive runs the motor: the user direction byte FF (6106, 6107, 6117) reverses it.
+                If Kind <> "6103" AndAlso Wide AndAlso Rec.Substring(20, 2) = "FF" Then Jog(a) = -Jog(a)
                 Return "OK"
             Case "GMDV"
                 If Kind = "6107" OrElse Kind = "6117" Then Return "00" & Raw(0) & H4(Pos(0)) & H4(Pos(0))

@@ -156,6 +156,8 @@ Friend Class TestHost
         Catch
         End Try
         For Each c As RenmeRixler In Me.Rix.DriveControllersPreliminary
+            ' Hidden stops a shown panel's timer, which would go on polling the stopped stand-in.
+            c.Appearance = eAppearance.Hidden
             CType(c, Control).Dispose()
         Next
         Me.MainForm.Dispose()
