@@ -129,9 +129,9 @@ Public Class Ixrarix6117
         Dim TBK As String
 
         TBK = IxrarixDriveServices.GetTbkString(Me)
-        ' The first 12 chars of the TBK string are dropped. The remaining string uses the same
+        ' The file prefix Model & Serial & ":" is dropped. The remaining string uses the same
         ' offsets as the RDCF answer.
-        TBK = TBK.Substring(12)
+        TBK = TBK.Substring(mModel.Length + mSerial.Length + 1)
 
         B = Byte.Parse(TBK.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier) : TextBox13.Text = B.ToString
         B = Byte.Parse(TBK.Substring(4, 2), Globalization.NumberStyles.AllowHexSpecifier) : TextBox2.Text = B.ToString
