@@ -951,7 +951,7 @@ Public Class Ixrarix6117
             If pos < TrackBar1.Minimum Then pos = TrackBar1.Minimum
             TrackBar1.Value = pos
 
-            If Ixrarix61161.ErrorBits > 0 OrElse Ixrarix61161.StatusBits > 255 Then
+            If Ixrarix61161.ErrorBits > 0 OrElse (Ixrarix61161.StatusBits And Not &H100UI) > 255 Then
                 ' ImageList3 index 0 is idle, 1 is active and 2 is error.
                 ToolStripStatusLabel2.Image = ImageList3.Images(2)
                 ToolStripStatusLabel2.ToolTipText = "Tensioner error"
