@@ -979,6 +979,8 @@ Public Class Ixrarix6117
             ' Shows "(not set)" until the next panel refresh shows the axis set position. SPOS is
             ' sent by the tick or bus cycle when SetPositionChangeFlag is raised.
             Label131.Text = "(not set)"
+            If Pos > Me.mDriveAxis(0).mMaxPos Then Pos = Me.mDriveAxis(0).mMaxPos
+            If Pos < Me.mDriveAxis(0).mMinPos Then Pos = Me.mDriveAxis(0).mMinPos
             Me.mDriveAxis(0).SetPosition = Pos
         End If
     End Sub
