@@ -129,9 +129,9 @@ Public Class Ixrarix6117
         Dim TBK As String
 
         TBK = IxrarixDriveServices.GetTbkString(Me)
-        ' The first 12 chars of the TBK string are dropped. The remaining string uses the same
+        ' The file prefix Model & Serial & ":" is dropped. The remaining string uses the same
         ' offsets as the RDCF answer.
-        TBK = TBK.Substring(12)
+        TBK = TBK.Substring(mModel.Length + mSerial.Length + 1)
 
         B = Byte.Parse(TBK.Substring(2, 2), Globalization.NumberStyles.AllowHexSpecifier) : TextBox13.Text = B.ToString
         B = Byte.Parse(TBK.Substring(4, 2), Globalization.NumberStyles.AllowHexSpecifier) : TextBox2.Text = B.ToString
@@ -953,7 +953,7 @@ Public Class Ixrarix6117
             If pos < TrackBar1.Minimum Then pos = TrackBar1.Minimum
             TrackBar1.Value = pos
 
-            If Ixrarix61161.ErrorBits > 0 OrElse Ixrarix61161.StatusBits > 255 Then
+            If Ixrarix61161.ErrorBits > 0 OrElse (Ixrarix61161.StatusBits And Not &H100UI) > 255 Then
                 ' ImageList3 index 0 is idle, 1 is active and 2 is error.
                 ToolStripStatusLabel2.Image = ImageList3.Images(2)
                 ToolStripStatusLabel2.ToolTipText = "Tensioner error"
@@ -981,6 +981,8 @@ Public Class Ixrarix6117
             ' Shows "(not set)" until the next panel refresh shows the axis set position. SPOS is
             ' sent by the tick or bus cycle when SetPositionChangeFlag is raised.
             Label131.Text = "(not set)"
+            If Pos > Me.mDriveAxis(0).mMaxPos Then Pos = Me.mDriveAxis(0).mMaxPos
+            If Pos < Me.mDriveAxis(0).mMinPos Then Pos = Me.mDriveAxis(0).mMinPos
             Me.mDriveAxis(0).SetPosition = Pos
         End If
     End Sub
