@@ -146,8 +146,12 @@ Public Class IxrarixTcpRemoteCmd
             ReadCnt = 0
             Try
                 Do
-                    ' Appending at ReadCnt joins reply fragments split across TCP segments.
-                    ReadCnt += TcpStream.Read(ReadBuffer, ReadCnt, ReadBuffer.Length - ReadCnt)
+                    ' Appending at ReadCnt joins reply fragments split across TCP segments. A read
+                    ' of nothing (the device closed, or a line longer than the buffer) ends as a
+                    ' timeout does.
+                    Dim Count As Integer = TcpStream.Read(ReadBuffer, ReadCnt, ReadBuffer.Length - ReadCnt)
+                    If Count = 0 Then Throw New IO.IOException("No reply data for " & Cmd)
+                    ReadCnt += Count
                     Response = Text.Encoding.ASCII.GetString(ReadBuffer, 0, ReadCnt)
                 Loop While Not Response.Contains(vbLf)     'While (no "\n" in answer and timeout)
                 'Set LF to (chr(10)) on device before first use
