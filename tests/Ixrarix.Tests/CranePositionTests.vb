@@ -46,4 +46,14 @@ Public Class CranePositionTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AConnectionTheDeviceClosesEndsAsACommunicationError()
+        Using h As New TestHost("CRANE1POS")
+            Dim Pos As RenmeRixler = h.Device("CRANE1POS")
+            h.Devices.Stop()
+            Assert.True(h.Update(Pos, eDriveAction.GetStatus))
+            Assert.True(Pos.HasCommunicationError)
+        End Using
+    End Sub
+
 End Class
