@@ -117,11 +117,15 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' Moves the controller into a new modal, topmost dialog whose client area is sized to the
-    ''' controller. It shows the setup panel appearance.
+    ''' controller. It shows the setup panel appearance. When the dialog is closed the controller
+    ''' goes back to its previous parent, location and appearance, so the host can poll it again.
     ''' </summary>
     Public Sub ShowDiagDialog(ByVal DiagController As RenmeRixler, ByVal StartPosition As FormStartPosition)
 
         DebugDlg = New DebugDialog
+        Dim PreviousAppearance As eAppearance = DiagController.Appearance
+        Dim PreviousParent As Control = CType(DiagController, Control).Parent
+        Dim PreviousLocation As Point = CType(DiagController, Control).Location
 
         DiagController.Appearance = eAppearance.SetupPanel
         DebugDlg.Controls.Add(DiagController)
@@ -132,6 +136,10 @@ Public Class RenmeRix
         DebugDlg.StartPosition = StartPosition
         DebugDlg.TopMost = True
         DebugDlg.ShowDialog()
+
+        If PreviousParent IsNot Nothing Then PreviousParent.Controls.Add(CType(DiagController, Control))
+        CType(DiagController, Control).Location = PreviousLocation
+        DiagController.Appearance = PreviousAppearance
 
     End Sub
 
@@ -169,9 +177,9 @@ Public Class RenmeRix
         IxrarixDriveServices.LogPath = Me.DriveControlSetup.LogPath
 
         Me.DriveControllersPreliminary.Clear()
-        TestFacility = IxrarixTestFacility.ReadFromFile(Me.DriveControlSetup.FacilityPathName) 'Reading facility file also declares all devices
+        TestFacility = IxrarixTestFacility.ReadFromFile(Me.DriveControlSetup.FacilityPathName, ErrStr) 'Reading facility file also declares all devices
         If TestFacility Is Nothing Then
-            Me.LogFeedForward(3, "6200", "Facility file " & Me.DriveControlSetup.FacilityPathName & ".xml could not be read.")
+            Me.LogFeedForward(3, "6200", ErrStr)
             Exit Sub
         End If
         ' Starts ControlDevices as an empty array, so each ReDim Preserve below grows it by
@@ -301,7 +309,7 @@ Public Class RenmeRix
                     DriveController.ProcessDataProvider = AddressOf ShareProcessData6221
                     DriveController.ComInterface = Nothing
 
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     ReDim Preserve Me.ControlDevices(Me.ControlDevices.Length)
                     Me.ControlDevices(Me.ControlDevices.Length - 1) = New IxrarixControlDevice
@@ -316,7 +324,7 @@ Public Class RenmeRix
                     DriveController.ProcessDataProvider = AddressOf ShareProcessData6222
                     DriveController.ComInterface = Nothing             'NOTE: 6222 has no communication interface, it reads from shared memory
 
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     Me.ProcessData6222 = New IxrarixProcessData
                     ' Nine entries, indices 0 to 8, matching the nine values copied in
@@ -335,7 +343,7 @@ Public Class RenmeRix
                     DriveController.CollisionRuleChecker = AddressOf CollisionChecker
                     DriveController.OemDistanceLimitChecker = AddressOf OemLimitChecker
                     DriveController.ComInterface = Nothing             'NOTE: 6223 has no communication interface, it reads from shared memory
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
 
                     ' Only BR1, BR2 and BR3 get a process data provider, each bound to the
@@ -369,7 +377,7 @@ Public Class RenmeRix
                     DriveController.LogFeeder = AddressOf LogFeedForward
                     DriveController.CollisionRuleChecker = AddressOf CollisionChecker
                     DriveController.ComInterface = Nothing             'NOTE: 6223 has no communication interface, it reads from shared memory
-                    DriveController.Initialize(TestFacility.DriveControllerDeclaration(i))
+                    If Not Me.InitializeCrane(DriveController, TestFacility.DriveControllerDeclaration(i), ErrStr) Then Exit Select
                     Me.DriveControllersPreliminary.Add(DriveController)
                     AddHandler DriveController.DriveStatusUpdated, AddressOf DeviceStatusUpdated
 
@@ -534,7 +542,7 @@ Public Class RenmeRix
         Dim textIn As StreamReader = Nothing
         Try
             Dim FileLine As String
-            Dim Fields() As String
+            Dim Separator As Integer
             Dim OprtCounter As Integer
 
             ' A missing OperatingDuration.dat also ends up in the catch below. The file must
@@ -545,16 +553,12 @@ Public Class RenmeRix
                 FileLine = textIn.ReadLine
                 If FileLine Is Nothing Then Exit Do
                 If FileLine = "" Then Continue Do
-                ' Each line reads "<Ident> $<count>", for example "IXRARIX6103:123.0 $4500". Lines
-                ' without exactly two space-separated fields, or with a non-integer count, are
-                ' skipped. A duplicate Ident makes Add throw, which is reported as
-                ' InvalidDataException.
-                Fields = FileLine.Split(CChar(" "))
-                If Fields.Length = 2 Then
-                    If Integer.TryParse(Fields(1).Substring(1), OprtCounter) Then   'Substring removes the $ from the beginning
-                        Me.OperatingDurations.Add(Fields(0), OprtCounter)
-                    End If
-                End If
+                ' Each line reads "<Ident> $<count>", for example "IXRARIX6103:123.0 $4500"; the
+                ' Ident may hold spaces (the 6105D serial does). A line without " $" and an integer
+                ' count, and a duplicate Ident (Add throws), are reported as InvalidDataException.
+                Separator = FileLine.LastIndexOf(" $")
+                If Separator < 0 OrElse Not Integer.TryParse(FileLine.Substring(Separator + 2), OprtCounter) Then Throw New FormatException("Malformed line: " & FileLine)
+                Me.OperatingDurations.Add(FileLine.Substring(0, Separator), OprtCounter)
             Loop
             textIn.Close()
         Catch ex As Exception
@@ -612,6 +616,20 @@ Public Class RenmeRix
             Newbie.Enabled = False
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Initializes a crane controller. As in AddDriveController, a failure (such as an unreadable
+    ''' crane config) goes to errs and the controller is not kept.
+    ''' </summary>
+    Private Function InitializeCrane(ByVal Newbie As RenmeRixler, ByVal DriveDeclaration As IxrarixDriveDeclaration, ByRef errs As String) As Boolean
+        Try
+            Newbie.Initialize(DriveDeclaration)
+            Return True
+        Catch ex As Exception
+            errs = "DriveController initialize failed, Name: " & DriveDeclaration.Name & " - " & ex.Message & vbNewLine
+            Return False
+        End Try
+    End Function
 
     ''' <summary>
     ''' Unlike AddDriveController, no DriveStatusUpdated handler is attached to Modbus devices.
@@ -672,12 +690,20 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' Rewrites the whole file (append False) from the dictionary. Only axes that existed at
-    ''' Initialize have a key. Any others are logged and not stored.
+    ''' Initialize have a key. Any others are logged and not stored. It runs on a thread-pool
+    ''' thread, where an exception would end the process, so a file that cannot be opened is
+    ''' logged and tried again on the next tick.
     ''' </summary>
     Private Sub OperatingDurationCallback(ByVal state As Object)
 
-        Dim TextOut As New StreamWriter(DriveControlSetup.MonitoringPath & "OperatingDuration.dat", False)
+        Dim TextOut As StreamWriter
         Dim Ident As String
+        Try
+            TextOut = New StreamWriter(DriveControlSetup.MonitoringPath & "OperatingDuration.dat", False)
+        Catch ex As Exception
+            Me.LogFeedForward(3, "6200", "Operating durations could not be saved: " & ex.Message)
+            Exit Sub
+        End Try
 
         For i = 0 To Me.DriveControllers.Count - 1
             For j = 0 To Me.DriveControllers(i).DriveAxis.Count - 1
@@ -754,9 +780,9 @@ Public Class RenmeRix
             Me.AllEnvironmentVolumes.Clear()
             For i = 0 To Environment.Length - 1
                 Dim DriveController As RenmeRixler = Me.FindDriveControllerByName(Environment(i))
-                ' Each name in Environment must resolve among the initialized DriveControllers.
-                ' Controllers that failed initialization are not in that list.
-                Me.AllEnvironmentVolumes = DriveController.CollectCollisionBodies(Me.AllEnvironmentVolumes)
+                ' Names that do not resolve among the initialized DriveControllers (not declared,
+                ' or failed initialization) add no bodies.
+                If DriveController IsNot Nothing Then Me.AllEnvironmentVolumes = DriveController.CollectCollisionBodies(Me.AllEnvironmentVolumes)
             Next
             If Not Me.FixedCollisionBodies Is Nothing AndAlso Me.FixedCollisionBodies.Length > 0 Then
                 Me.AllEnvironmentVolumes.AddRange(Me.FixedCollisionBodies)
@@ -1169,14 +1195,15 @@ Public Class RenmeRix
 
     ''' <summary>
     ''' The timer is stopped first so no further periodic save starts, then the counters are saved
-    ''' one last time.
+    ''' one last time. Without the timer Initialize did not load the counters, and the file is
+    ''' left as it is.
     ''' </summary>
     Public Sub Dispose()
         If Me.OperatingDurationTimer IsNot Nothing Then
             Me.OperatingDurationTimer.Change(-1, -1)
             Me.OperatingDurationTimer.Dispose()
+            Me.OperatingDurationCallback(Nothing)
         End If
-        Me.OperatingDurationCallback(Nothing)
     End Sub
 
 End Class

@@ -34,7 +34,12 @@ Friend Class Drive
     Private ReadOnly N As Integer, Speed As Double, Wide As Boolean, EnaBit As Integer
     Private Rec As String
     Private ReadOnly Pos(1), Tgt(1), Rate(1) As Double, Moving(1) As Boolean, Jog(1) As Integer
-    Private Deadman As Integer, Last As Double
+    Private Last As Double
+    ' The dead-man counter of the last GSTS.
+    Public Deadman As Integer
+    ' Status bits of axis a the drive's inputs toggle (a limit switch, jam or error bit set, the
+    ' drive-enable bit cleared); bits 8-15 go to the second status byte of the one-axis layouts.
+    Public Flags(1) As Integer
 
     Public Sub New(owner As StandIn, model As String, ip As String, bus As String, axes As Integer)
         MyBase.New(owner, model, ip, bus)
@@ -66,6 +71,11 @@ Friend Class Drive
     Private Function Base(a As Integer) As Integer
         Return If(Wide, 26, 12) + 26 * a
     End Function
+
+    ' Byte i of the config record (as WRCF would write it).
+    Public Sub SetConfigByte(i As Integer, v As Byte)
+        Rec = Put(Rec, 2 * i, v.ToString("X2"))
+    End Sub
 
     Private Function Field(a As Integer, k As Integer) As Integer
         Return Convert.ToInt16(Rec.Substring(Base(a) + 4 * k, 4), 16)
@@ -102,7 +112,8 @@ Friend Class Drive
 
     Private Function Status(a As Integer) As String
         If a >= N Then Return "0000000000"
-        Dim s = If(Moving(a) OrElse Jog(a) <> 0, 1, 0) Or If(Reached(a), 2, 0) Or EnaBit
+        ' The 6109 has no reached bit; its &H02 is a switch input.
+        Dim s = (If(Moving(a) OrElse Jog(a) <> 0, 1, 0) Or If(Reached(a) AndAlso Kind <> "6109", 2, 0) Or EnaBit) Xor (Flags(a) And &HFF)
         ' 6108: limit switch (&H04) while the axis stands at an end of its travel.
         If Kind = "6108" AndAlso (Pos(a) <= Field(a, 0) OrElse Pos(a) >= Field(a, 1)) Then s = s Or 4
         Return s.ToString("X2") & H4(Pos(a)) & H4(Tgt(a))
@@ -144,12 +155,14 @@ Friend Class Drive
                         Return Status(0)
                     Case Else
                         Dim s = Status(0)
-                        Return s.Substring(0, 2) & "00" & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
+                        Return s.Substring(0, 2) & (Flags(0) >> 8).ToString("X2") & s.Substring(2) & If(Kind = "6112", H4(If(Moving(0), 150, 0)), "")
                 End Select
             Case "SPOS"
                 If par.Length < 4 * N Then Return "ERR:PARM"
+                Dim t = Enumerable.Range(0, N).Select(Function(a) CInt(Convert.ToInt16(par.Substring(4 * a, 4), 16))).ToArray()
+                If Enumerable.Range(0, N).Any(Function(a) t(a) < Field(a, 0) OrElse t(a) > Field(a, 1)) Then Return "ERR:PARM"
                 For a = 0 To N - 1
-                    Tgt(a) = Convert.ToInt16(par.Substring(4 * a, 4), 16)
+                    Tgt(a) = t(a)
                 Next
                 Return "OK"
             Case "MRUN", "MSTP"
@@ -166,6 +179,8 @@ Friend Class Drive
                 ' 6108 form !!aadd: axis aa, dd a direction flag (FF toward Min, 00 toward Max), a run to the end.
                 If p.Length = 4 Then a = Math.Min(N, Math.Max(1, Hex(p.Substring(0, 2)))) - 1 : p = If(p.Substring(2) = "00", "40", "C0")
                 Jog(a) = Convert.ToSByte(p, 16) : Moving(a) = False
+                ' Direct drive runs the motor: the user direction byte FF (6106, 6107, 6117) reverses it.
+                If Kind <> "6103" AndAlso Wide AndAlso Rec.Substring(20, 2) = "FF" Then Jog(a) = -Jog(a)
                 Return "OK"
             Case "GMDV"
                 If Kind = "6107" OrElse Kind = "6117" Then Return "00" & Raw(0) & H4(Pos(0)) & H4(Pos(0))
