@@ -11,6 +11,8 @@ Public Class MainForm
     Public Sub New(Setup As RenmeRix.RenmeRixSetup)
         InitializeComponent()
         Me.Setup = Setup
+        ' A mistake typed into a panel (a number a setup box cannot take) is logged, not fatal.
+        AddHandler Application.ThreadException, Sub(sender As Object, e As Threading.ThreadExceptionEventArgs) Me.Log(3, "Example", e.Exception.Message)
     End Sub
 
     Private Sub Log(Level As Integer, Source As String, Message As String)

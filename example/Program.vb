@@ -21,6 +21,7 @@ Module Program
         Setup.PositionsPath = DataDir & Path.DirectorySeparatorChar
 
         Application.EnableVisualStyles()
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
         Application.Run(New MainForm(Setup))
     End Sub
 
