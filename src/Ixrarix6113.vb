@@ -120,12 +120,19 @@ Public Class Ixrarix6113
     ''' </summary>
     Public Overrides Function UpdateDrive(ByVal Action As eDriveAction) As Boolean
         If Not Me.CanUpdate Then Return False
+        Me.UpdateDriveBus()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' One bus pass of the host or of the shown panel; the status update feeds the crane data.
+    ''' </summary>
+    Private Sub UpdateDriveBus()
         stpw.Restart()
         Me.DeviceGetPositions()
         mBusTimeForStatusUpdate = CInt(stpw.ElapsedMilliseconds)
         RaiseEventDriveStatusUpdated(Me)
-        Return True
-    End Function
+    End Sub
 
     Private Sub DeviceGetPositions()
 
@@ -171,11 +178,11 @@ Public Class Ixrarix6113
 
     Private Sub TickTimer_Tick(sender As Object, e As EventArgs) Handles TickTimer.Tick
         If mComInterface Is Nothing OrElse mHasCommunicationError Then Exit Sub
-        Me.DeviceGetPositions()
+        Me.UpdateDriveBus()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Me.DeviceGetPositions()
+        Me.UpdateDriveBus()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

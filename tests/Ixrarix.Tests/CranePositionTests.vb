@@ -47,6 +47,20 @@ Public Class CranePositionTests
     End Sub
 
     <Fact>
+    Public Sub AShownPanelKeepsFeedingTheCraneBuffer()
+        Using h As New TestHost("CRANE1POS")
+            Dim Pos As RenmeRixler = h.Device("CRANE1POS")
+            Dim Before As Date = Now
+            Pos.Appearance = eAppearance.SetupPanel
+            Try
+                Assert.True(TestHost.WaitFor(Function() h.Rix.ProcessDataCrane1.TimeStamp > Before, 3000))
+            Finally
+                Pos.Appearance = eAppearance.Hidden
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AConnectionTheDeviceClosesEndsAsACommunicationError()
         Using h As New TestHost("CRANE1POS")
             Dim Pos As RenmeRixler = h.Device("CRANE1POS")
