@@ -189,7 +189,8 @@ Public Class CraneTests
             ' No update for longer than the dead man time (3 s).
             Assert.True(StartX(26000))
             Assert.True(TestHost.WaitFor(Function() Br.DeviceErrorBits = CUInt(RenmeRixlerBase.eErrorBits.Timeout), 5000))
-            Assert.Equal(0US, h.Devices.GetWebIoOutputs(K1))
+            ' The timer thread sets the error bit first and writes the stop bits after it.
+            Assert.True(TestHost.WaitFor(Function() h.Devices.GetWebIoOutputs(K1) = 0, 2000))
             Assert.False(Busy(Br))
             Assert.Contains("Stopped by dead man timer.", h.LogText())
         End Using
