@@ -233,7 +233,7 @@ Partial Class Ixrarix6103
 
         '   Identify
         '   This section runs under own thread!
-        System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If System.Threading.Thread.CurrentThread.Name Is Nothing Then System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
         ' Runs on the task thread started by Initialize. On a bus error it returns here, leaving
         ' ConstructorRuns set and no unit assigned.
         mComInterface.RemoteCmd("#" & Me.mBusAddress & "IDFY" & vbLf, ans, ans_err)

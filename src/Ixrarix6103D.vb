@@ -450,7 +450,7 @@ Partial Friend Class Ixrarix6103D
         Dim ans As String = ""
         Dim ErrAns As String = ""
 
-        System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If System.Threading.Thread.CurrentThread.Name Is Nothing Then System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
 
         '09-10-21

@@ -238,7 +238,7 @@ Friend Class Ixrarix6105S
         Dim Errs As String = ""
 
         Try
-            Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+            If Threading.Thread.CurrentThread.Name Is Nothing Then Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
             IxrarixWinch1.ComInterface = Modbus
             IxrarixWinch1.LogFeeder = mLogFeeder

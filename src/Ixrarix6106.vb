@@ -142,7 +142,7 @@ Partial Friend Class Ixrarix6106
     Private Sub InitializeBusHardwareAsync()
         Dim RemoteAnswer As String = ""
         Dim ErrorString As String = ""
-        Thread.CurrentThread.Name = "InitAsync-Thread"
+        If Thread.CurrentThread.Name Is Nothing Then Thread.CurrentThread.Name = "InitAsync-Thread"
         mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & vbLf, RemoteAnswer, ErrorString)
         If ErrorString <> "" Then
             Log(3, ErrorString & vbNewLine)

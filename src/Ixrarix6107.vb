@@ -356,7 +356,7 @@ Public Class Ixrarix6107
     Private Sub InitializeBusHardwareAsync()
         Dim Ansx As String = ""
         Dim ErrCmd As String = ""
-        System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If System.Threading.Thread.CurrentThread.Name Is Nothing Then System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
         mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & vbLf, Ansx, ErrCmd)
         If ErrCmd <> "" Then

@@ -74,7 +74,7 @@ Partial Public Class Ixrarix6108
         Dim ans As String = ""
         Dim errmsg As String = ""
 
-        System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If System.Threading.Thread.CurrentThread.Name Is Nothing Then System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
         ' The IDFY answer holds the model in chars 3-6, the serial in 7-10, the firmware in 11-14,
         ' the axis count as hex in 15-16 and the feature bits as hex in 17-18. For example, "02"

@@ -316,7 +316,7 @@ Partial Public Class Ixrarix6112
 
     Private Sub InitializeBusHardwareAsync()
         Dim ans As String = "", err As String = ""
-        Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If Threading.Thread.CurrentThread.Name Is Nothing Then Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
         mComInterface.RemoteCmd("#" + mBusAddress + "IDFY" + vbLf, ans, err)
         If Not err = "" Then

@@ -269,7 +269,7 @@ Public Class Ixrarix6114
         Dim RemoteAnswer As String = ""
         Dim RemoteError As String = ""
 
-        Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If Threading.Thread.CurrentThread.Name Is Nothing Then Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
         'IDFY
         mComInterface.RemoteCmd("#" + mBusAddress + "IDFY" + Chr(10), RemoteAnswer, RemoteError)

@@ -401,7 +401,7 @@ Public Class Ixrarix6117
         Dim Answer As String = ""
         Dim Err As String = ""
 
-        System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
+        If System.Threading.Thread.CurrentThread.Name Is Nothing Then System.Threading.Thread.CurrentThread.Name = "InitAsync-Thread"
 
         mComInterface.RemoteCmd("#" + mBusAddress + "IDFY" + vbLf, Answer, Err)
 
