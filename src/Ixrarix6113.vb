@@ -10,7 +10,6 @@ Public Class Ixrarix6113
     Inherits RenmeRixlerBase
 
     Private MustUpdateGuiAfterGetStatus As Boolean = False
-    Private LastGposAnswer As String = ""
     Private WithEvents TickTimer As New Windows.Forms.Timer
     Private stpw As New Stopwatch
 
@@ -149,7 +148,6 @@ Public Class Ixrarix6113
             For i = 0 To mDriveAxis.Count - 1
                 mDriveAxis(i).mCurrentPosition = Integer.Parse(RemoteAnswer.Substring(8 * i, 8), Globalization.NumberStyles.AllowHexSpecifier)
             Next
-            LastGposAnswer = RemoteAnswer
             MustUpdateGuiAfterGetStatus = True
             Me.Invalidate()
         Catch ex As Exception

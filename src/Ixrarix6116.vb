@@ -212,7 +212,7 @@ Public Class Ixrarix6116
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        Me.DeviceUpdateStatus(mTensionControlMode <> eTensionControlMode.Idle, mTensionControlMode = eTensionControlMode.Position, mPositionSetPoint)
+        Me.SendMode(mTensionControlMode)
     End Sub
 
     Private Sub Ixrarix6116_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
