@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The host's part: starts RenmeRix, lists its controllers, shows the selected one as operator
-''' panel, opens its setup panel in the diag dialog, polls the hidden ones and logs.
+''' panel, opens its setup panel in the diag dialog, clears its errors, polls the hidden ones and logs.
 ''' </summary>
 Public Class MainForm
 
@@ -74,6 +74,12 @@ Public Class MainForm
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         IxrarixDriveServices.MakeBackupForAllDevices(Me.Rix.DriveControllers)
         Me.Log(1, "Example", "TEDS backups written to " & IxrarixDriveServices.TedsBackupPath)
+    End Sub
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        If Me.ShownController Is Nothing Then Exit Sub
+        Me.ShownController.ClearErrors()
+        Me.Log(1, "Example", "ClearErrors on " & Me.ShownController.Name & ", error bits now &H" & Hex(Me.ShownController.DeviceErrorBits))
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
