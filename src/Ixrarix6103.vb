@@ -4,7 +4,7 @@ Partial Class Ixrarix6103
     Private MustUsePolynomScaling As Boolean = False
     Private TiltAngle As IxrarixPolynom2ndOrder
 
-    Private WithEvents SupervisorTimer As New Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private stpw As New System.Diagnostics.Stopwatch
 
     Private LastRdcfAnswer As String
@@ -310,7 +310,8 @@ Partial Class Ixrarix6103
 
         RequestedAction = Action
         ' When the worker is busy the request is not lost, because the running DoWork loop reads
-        ' RequestedAction again after finishing its current action.
+        ' RequestedAction again after finishing its current action, or the completion handler
+        ' starts the worker again.
         If Not UpdateAsyncWorker.IsBusy Then
             UpdateAsyncWorker.RunWorkerAsync()
         End If
@@ -335,6 +336,12 @@ Partial Class Ixrarix6103
             UpdateDriveBusAsync(TmpAction)
 
         Loop
+    End Sub
+
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle AndAlso Not UpdateAsyncWorker.IsBusy Then
+            UpdateAsyncWorker.RunWorkerAsync()
+        End If
     End Sub
 
 
@@ -454,7 +461,7 @@ Partial Class Ixrarix6103
             LastRdcfAnswer = ans
             ' This flag is consumed by Ixrarix6103_Paint, which also sets the TrackBar range.
             MustUpdateGuiAfterReadConfig = True
-            Panel1.Invalidate()
+            Invalidate()
         End If
     End Sub
 
@@ -890,6 +897,10 @@ Partial Class Ixrarix6103
         mComInterface.RemoteCmd("#" & mBusAddress & "GMDV" & vbLf, ans, ans_err)
         Log(eLogLevel.Info, ans & vbNewLine)
         ' The answer holds two four-digit hex words, shown as PotRaw and PotScaled.
+        If ans_err <> "" OrElse ans.Length < 8 Then
+            Log(eLogLevel.Warning, ans_err & vbNewLine)
+            Exit Sub
+        End If
         Label6.Text = UShort.Parse(ans.Substring(0, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
         Label7.Text = UShort.Parse(ans.Substring(4, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
     End Sub
@@ -1063,12 +1074,13 @@ Partial Class Ixrarix6103
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 
     Private Sub Ixrarix6103_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
         Debug.WriteLine("Disposed")
     End Sub
