@@ -14,13 +14,14 @@ Partial Friend Class Ixrarix6106
     Private mSetupDirection As Byte
 
     Private WithEvents TickTimer As New System.Windows.Forms.Timer
-    Private WithEvents SupervisorTimer As New System.Windows.Forms.Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As BackgroundWorker
     Public Event OperatorRequest1(data As Integer)
     Private stpw As New Stopwatch
     Private rc As IxrarixDriveRecorder
     Private RequestedAction As eDriveAction
     Private TmpAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
 
 
     Public Sub New()
@@ -137,6 +138,7 @@ Partial Friend Class Ixrarix6106
         ' Bus setup runs on its own task, so Initialize returns without waiting for the device.
         Dim T As New Task(AddressOf InitializeBusHardwareAsync)
         T.Start()
+        T.ContinueWith(Sub(ft) Log(eErrorLevels.error, "Exception from " & ft.Exception.GetBaseException().Source & ", " & ft.Exception.GetBaseException().Message & vbNewLine), TaskContinuationOptions.OnlyOnFaulted)
     End Sub
 
     Private Sub InitializeBusHardwareAsync()
@@ -195,7 +197,9 @@ Partial Friend Class Ixrarix6106
 
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
         If Me.CanUpdate = False Then Return False
-        RequestedAction = Action
+        SyncLock ActionLock
+            RequestedAction = Action
+        End SyncLock
         ' A busy worker still picks up the action just stored, so the request counts as accepted.
         If UpdateAsyncWorker.IsBusy = True Then Return True
         UpdateAsyncWorker.RunWorkerAsync()
@@ -210,8 +214,10 @@ Partial Friend Class Ixrarix6106
             '----------------------------------------------------------------------------------
             ' This is designed to supress the UpdateDrive requests that come in during one.
             '----------------------------------------------------------------------------------
-            TmpAction = Me.RequestedAction
-            Me.RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = Me.RequestedAction
+                Me.RequestedAction = eDriveAction.Idle
+            End SyncLock
 
             stpw.Reset()
             stpw.Start()
@@ -328,7 +334,7 @@ Partial Friend Class Ixrarix6106
 
             LastRdcfAnswer = RemoteAnswer
             MustUpdateGuiAfterReadConfig = True
-            Panel1.Invalidate()
+            Me.Invalidate()
 
         Else
             Log(eErrorLevels.error, ErrorString & vbNewLine)
@@ -761,13 +767,17 @@ Partial Friend Class Ixrarix6106
     ''' <summary>
     ''' This acts as a one-shot: it fires once per pass that overruns 1000 ms.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' raise the communication error if expired
         Me.SetDeviceError(eErrorBits.CommunicationError)
         SupervisorTimer.Stop()
     End Sub
 
     Private Sub Ixrarix6106_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
+        TickTimer.Dispose()
+        SupervisorTimer.Stop()
+        SupervisorTimer.Dispose()
         Me.UpdateAsyncWorker.Dispose()
     End Sub
 
@@ -784,6 +794,10 @@ Partial Friend Class Ixrarix6106
         Dim ErrorString As String = ""
         Dim sht As UShort
         mComInterface.RemoteCmd("#" & mBusAddress & "GMDV" & vbLf, RemoteAnswer, ErrorString)
+        If ErrorString <> "" OrElse Len(RemoteAnswer) < 8 Then
+            Log(eErrorLevels.error, ErrorString & RemoteAnswer & vbNewLine)
+            Return
+        End If
         ' GMDV answers with two unsigned four-digit hex values, shown in hex again.
         sht = CType(UInt16.Parse(RemoteAnswer.Substring(0, 4), Globalization.NumberStyles.AllowHexSpecifier), UInt16)
         Label6.Text = sht.ToString("X04")
@@ -837,7 +851,8 @@ Partial Friend Class Ixrarix6106
         ' (20-21), UserOffset (22-25), MinPos, MaxPos, ParkPos (26-37), tolerance (38-39) and six
         ' zeros.
         ComString = "16"
-        ' An empty or out-of-range entry throws here, before anything is sent.
+        ' An empty or out-of-range entry stops the write here, before anything is sent.
+        Try
         byt = Byte.Parse(TextBox13.Text)
         ComString &= byt.ToString("X02")
         ComString &= "00000000"
@@ -863,6 +878,10 @@ Partial Friend Class Ixrarix6106
         ComString &= byt.ToString("X02")
         ComString &= "0000"
         ComString &= "00"
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" & mBusAddress & "WRCF" & ComString & vbLf, RemoteAnswer, ErrorString)
         If ErrorString = "" AndAlso RemoteAnswer = "OK" Then
             ' STCF is sent only after WRCF was answered OK. No message appears if either step
