@@ -18,12 +18,13 @@ Public Class Ixrarix6107
     Private UserDir As Byte
     Private StopSwitchElongationFlag As Boolean = False
     Private WithEvents TickTimer As New Timer
-    Private WithEvents SupervisorTimer As New Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private WithEvents StopSwitchElongationTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As System.ComponentModel.BackgroundWorker
     Private stpw As New Stopwatch
     Private RequestedAction As eDriveAction
     Private TmpAction As eDriveAction
+    Private ReadOnly RequestLock As New Object
 
     Public Event OperatorRequest1(data As Integer)
 
@@ -168,7 +169,7 @@ Public Class Ixrarix6107
                 "To which end should drive move now? Enter MIN or MAX." & vbCrLf &
                 "Be aware that moving to the wrong end can cause damages.")
         ParentForm.TopMost = pt
-        Dim StoreEnabled As Boolean = CType(Me, Control).Enabled
+        Dim StoreEnabled As Boolean = mEnabled
         mEnabled = False
         Dim Cmd As String = ""
         Dim Ansx As String = ""
@@ -409,18 +410,28 @@ Public Class Ixrarix6107
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
         If Not CanUpdate Then Return False
 
-        RequestedAction = Action
-        If Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
+        SyncLock RequestLock
+            RequestedAction = Action
+            If Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
+        End SyncLock
         Return True
     End Function
+
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        SyncLock RequestLock
+            If RequestedAction <> eDriveAction.Idle AndAlso Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
+        End SyncLock
+    End Sub
 
     Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
         ' Drains requests until none is pending. Each cycle restarts the stopwatch behind
         ' mBusTimeForStatusUpdate and arms SupervisorTimer, which UpdateDriveBusAsync stops after
         ' a cycle without exception.
         Do Until RequestedAction = eDriveAction.Idle
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock RequestLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset()
             stpw.Start()
             SupervisorTimer.Interval = 1000
@@ -521,7 +532,7 @@ Public Class Ixrarix6107
         MustUpdateGuiAfterReadConfig = True
         ' MustUpdateGuiAfterReadConfig is consumed by Ixrarix6107_Paint on the next paint of this
         ' control.
-        Panel1.Invalidate()
+        Invalidate()
     End Sub
 
     Private Sub DeviceMotorStop()
@@ -949,7 +960,7 @@ Public Class Ixrarix6107
         End If
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceErrors.WorkerAsyncUpdateTimeout)
         SupervisorTimer.Stop()
     End Sub
@@ -963,6 +974,12 @@ Public Class Ixrarix6107
     End Sub
 
     Private Sub Ixrarix6107_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
+        SupervisorTimer.Stop()
+        StopSwitchElongationTimer.Stop()
+        TickTimer.Dispose()
+        SupervisorTimer.Dispose()
+        StopSwitchElongationTimer.Dispose()
         UpdateAsyncWorker.Dispose()
     End Sub
 
