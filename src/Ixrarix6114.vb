@@ -14,7 +14,7 @@ Public Class Ixrarix6114
     Private LastRdcfAnswer As String
 
     Private WithEvents TickTimer As New Windows.Forms.Timer
-    Private WithEvents SupervisorTimer As New Windows.Forms.Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As BackgroundWorker
     Private stpw As New Stopwatch
 
@@ -309,7 +309,7 @@ Public Class Ixrarix6114
             Me.Invalidate()
             ' Bit 512, set in the constructor, is cleared only here, after identity, config and
             ' status were read. A failed IDFY leaves it set.
-            Me.ClearDeviceError(512UI)
+            If mHasCommunicationError = False Then Me.ClearDeviceError(512UI)
 
         Else
 
@@ -365,6 +365,12 @@ Public Class Ixrarix6114
 
         Loop
 
+    End Sub
+
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle AndAlso UpdateAsyncWorker.IsBusy = False Then
+            UpdateAsyncWorker.RunWorkerAsync()
+        End If
     End Sub
 
     Private Sub UpdateDriveBusAsync(ByVal Action As eDriveAction)
@@ -517,7 +523,7 @@ Public Class Ixrarix6114
 
             LastRdcfAnswer = strAnswer
             MustUpdateGuiAfterReadConfig = True
-            Panel1.Invalidate()
+            Me.Invalidate()
 
         End If
 
@@ -1116,7 +1122,7 @@ Public Class Ixrarix6114
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
         Me.SetDeviceError(1024UI)
         SupervisorTimer.Stop()
     End Sub
