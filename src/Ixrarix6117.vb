@@ -24,8 +24,8 @@ Public Class Ixrarix6117
     Private StopSwitchElongationFlag As Boolean = False
 
     Private WithEvents TickTimer As New System.Windows.Forms.Timer
-    Private WithEvents SupervisorTimer As New System.Windows.Forms.Timer
-    Private WithEvents StopSwitchElongationTimer As New System.Windows.Forms.Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
+    Private WithEvents StopSwitchElongationTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As BackgroundWorker
     Private stpw As New Stopwatch
 
@@ -40,6 +40,13 @@ Public Class Ixrarix6117
         Dim Err As String = ""
 
         mComInterface.RemoteCmd("#" + mBusAddress + "GMDV" + vbLf, Answer, Err)
+
+        If Err <> "" Then
+            Log(3, Err + vbNewLine)
+            mHasCommunicationError = True
+            Exit Sub
+        End If
+        If Answer.Length < 14 Then Exit Sub
 
         ' All four values are shown again as fixed-width hex.
         Label5.Text = Byte.Parse(Answer.Substring(0, 2), Globalization.NumberStyles.AllowHexSpecifier).ToString("X02")
@@ -469,6 +476,10 @@ Public Class Ixrarix6117
     End Function
     Private TmpAction As eDriveAction
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle AndAlso Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
         ' Loops until no new action arrived during the previous cycle.
         Do While RequestedAction <> eDriveAction.Idle
@@ -602,7 +613,7 @@ Public Class Ixrarix6117
         LastRdcfAnswer = Answer
 
         MustUpdateGuiAfterReadConfig = True
-        Panel1.Invalidate()
+        Invalidate()
     End Sub
 
     Private Sub DeviceMotorStop()
@@ -613,6 +624,7 @@ Public Class Ixrarix6117
 
         mComInterface.RemoteCmd("#" + mBusAddress + "MSTP" + vbLf, Answer, Err)
         TensionOffCountdown = 1
+        TensionOnCountdown = -1
         ' A stop always arms the tension shutdown and resets the deadman counter, even when MSTP
         ' fails on the bus.
         DeadmanCounter = 0
@@ -794,8 +806,6 @@ Public Class Ixrarix6117
                     Axis.mDestinationReached = True
                 End If
 
-                LastStopSwitchStatus = ActualHysteresis
-
                 ' The limit switch (status bit 0x04) only counts when feature bit 0x80 is set in
                 ' the device configuration.
                 If (DevStsByte0 And &H4) <> 0 AndAlso (Me.mFeatureBits And &H80) <> 0 Then
@@ -813,6 +823,7 @@ Public Class Ixrarix6117
                     StopSwitchElongationTimer.Start()
                     Log(2, "Limit switch activated at position " + Axis.CurrentPosition.ToString + " mm." + vbCrLf)
                 End If
+                LastStopSwitchStatus = ActualHysteresis
 
                 If (DevStsByte0 And &H10) <> 0 Then
                     mDriveEnableStatus = True
@@ -1120,18 +1131,24 @@ Public Class Ixrarix6117
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' This is a one-shot timer: it flags the timeout once and stops.
         SetDeviceError(eDevErr.SupervisorTimeout)
         SupervisorTimer.Stop()
     End Sub
 
-    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Tick
+    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
         StopSwitchElongationTimer.Stop()
         Me.StopSwitchElongationFlag = False
     End Sub
 
     Private Sub Ixrarix6117_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
+        TickTimer.Dispose()
+        SupervisorTimer.Stop()
+        SupervisorTimer.Dispose()
+        StopSwitchElongationTimer.Stop()
+        StopSwitchElongationTimer.Dispose()
         Me.UpdateAsyncWorker.Dispose()
     End Sub
 End Class

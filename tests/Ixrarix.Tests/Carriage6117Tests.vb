@@ -50,6 +50,16 @@ Public Class Carriage6117Tests
     Public Sub HostMovesTheCarriageWithTheTensionerFollowingAndATensionerErrorStopsIt()
         Using h As New TestHost("CARR1")
             Dim c As Ixrarix6117 = CType(h.Device("CARR1"), Ixrarix6117)
+            ' A stop before the delayed MRUN (two cycles after the tensioner is switched on) cancels the run.
+            Dim Start As Integer = h.Devices.GetPosition(Ip, "05", 0)
+            c.DriveAxis(0).SetPosition = 400
+            Assert.True(h.Update(c, eDriveAction.StartMove))
+            Assert.True(h.Update(c, eDriveAction.StopMoving))
+            For i = 1 To 3
+                Assert.True(h.Update(c, eDriveAction.GetStatus))
+            Next
+            Threading.Thread.Sleep(300)
+            Assert.Equal(Start, h.Devices.GetPosition(Ip, "05", 0))
             For Each Target As Integer In {400, -300}
                 Assert.True(h.MoveTo(c, 0, Target))
                 Assert.Equal(Target, h.Devices.GetPosition(Ip, "05", 0))
@@ -71,6 +81,23 @@ Public Class Carriage6117Tests
             Threading.Thread.Sleep(300)
             Assert.Equal(Stopped, h.Devices.GetPosition(Ip, "05", 0))
             Assert.False(c.UpdateDrive(eDriveAction.GetStatus))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ALimitSwitchStopIsHeldFiveSecondsAfterTheSwitchOpens()
+        Using h As New TestHost(False, "CARR1")
+            ' Feature bit &H80: the limit switch (status bit &H4) counts.
+            h.Devices.SetDriveConfigByte(Ip, "05", 1, &H80)
+            h.Start()
+            Dim c As RenmeRixler = h.Device("CARR1")
+            h.Devices.SetDriveFlags(Ip, "05", 0, &H4)
+            Assert.True(h.Update(c, eDriveAction.GetStatus))
+            h.Devices.SetDriveFlags(Ip, "05", 0, 0)
+            Assert.True(h.Update(c, eDriveAction.GetStatus))
+            Assert.True(c.DriveAxis(0).StopLimit)
+            Assert.Contains("Limit switch activated", h.LogText())
+            Assert.True(TestHost.WaitFor(Function() h.Update(c, eDriveAction.GetStatus) AndAlso Not c.DriveAxis(0).StopLimit, 8000))
         End Using
     End Sub
 
