@@ -20,6 +20,9 @@ Public Class Ixrarix6222
     Private WebIoK3 As New IxrarixWebIo("")
     Private WebIoK4 As New IxrarixWebIo("")
 
+    ' Sperrobjekt für das gemeinsame Eingangswort von K3 und K4
+    Private ReadOnly InputBitsLock As New Object
+
     'Flag zur Auslösung des GUI-Updates
     Dim MustUpdateK3GuiAfterGetStatus As Boolean = False
     Dim MustUpdateK4GuiAfterGetStatus As Boolean = False
@@ -1199,8 +1202,10 @@ Public Class Ixrarix6222
             WebIoK4.ReadPorts(PortDataK4_1, PortDataK4_2, ErrorText)                  ' Eingänge
         End If
 
-        mDeviceInputBits = mDeviceInputBits And &HFFFFFFFFFFFF0000
-        mDeviceInputBits = mDeviceInputBits Or PortDataK4_1
+        SyncLock InputBitsLock
+            mDeviceInputBits = mDeviceInputBits And &HFFFFFFFFFFFF0000
+            mDeviceInputBits = mDeviceInputBits Or PortDataK4_1
+        End SyncLock
 
         If ErrorText <> "" Then
             Log(3, ErrorText)
@@ -1242,9 +1247,11 @@ Public Class Ixrarix6222
 
         ' K3 inputs fill the high half of the input word. tmp widens the value to 32 bits before
         ' the shift, because a shift by 16 on a 16-bit value is masked to a shift by 0.
-        mDeviceInputBits = mDeviceInputBits And &HFFFF
-        Dim tmp As UInt32 = PortDataK3_1
-        mDeviceInputBits = mDeviceInputBits Or (tmp << 16)
+        SyncLock InputBitsLock
+            mDeviceInputBits = mDeviceInputBits And &HFFFF
+            Dim tmp As UInt32 = PortDataK3_1
+            mDeviceInputBits = mDeviceInputBits Or (tmp << 16)
+        End SyncLock
 
         If ErrorText <> "" Then
             Log(3, ErrorText)
