@@ -21,6 +21,7 @@ Public Class Ixrarix6223
     Dim BusTask As Task
     Dim WebIoIpK1 As String
     Dim WebIoIpK2 As String
+    Private ReadOnly InputBitsLock As New Object()
 
     ''' <summary>
     ''' In both the input and the output word, the low 16 bits belong to K2 and bits 16-31 to K1.
@@ -876,10 +877,14 @@ Public Class Ixrarix6223
             If (ErrorLines = "") Then
                 WebIoK2.ReadPorts(InBitsK2, ReadBackBitsK2, ErrorLines)
             End If
-            mDeviceInputBits = (mDeviceInputBits And &HFFFFFFFFFFFF0000UL) Or InBitsK2
+            SyncLock InputBitsLock
+                mDeviceInputBits = (mDeviceInputBits And &HFFFFFFFFFFFF0000UL) Or InBitsK2
+            End SyncLock
         Else
-            mDeviceInputBits = (mDeviceInputBits And &HFFFFFFFFFFFF0000UL)
-            mDeviceInputBits = mDeviceInputBits Or InBitsK2
+            SyncLock InputBitsLock
+                mDeviceInputBits = (mDeviceInputBits And &HFFFFFFFFFFFF0000UL)
+                mDeviceInputBits = mDeviceInputBits Or InBitsK2
+            End SyncLock
         End If
         If (ErrorLines <> "") Then
             Log(3, ErrorLines)
@@ -961,11 +966,15 @@ Public Class Ixrarix6223
                 WebIoK1.ReadPorts(InBitsK1, ReadBackBitsK1, ErrorLines)
             End If
             InBitsU32 = InBitsK1
-            mDeviceInputBits = (mDeviceInputBits And &HFFFFUL) Or (InBitsU32 << 16)
+            SyncLock InputBitsLock
+                mDeviceInputBits = (mDeviceInputBits And &HFFFFUL) Or (InBitsU32 << 16)
+            End SyncLock
         Else
-            mDeviceInputBits = (mDeviceInputBits And &HFFFFUL)
-            InBitsU32 = InBitsK1
-            mDeviceInputBits = mDeviceInputBits Or (InBitsU32 << 16)
+            SyncLock InputBitsLock
+                mDeviceInputBits = (mDeviceInputBits And &HFFFFUL)
+                InBitsU32 = InBitsK1
+                mDeviceInputBits = mDeviceInputBits Or (InBitsU32 << 16)
+            End SyncLock
         End If
         If (ErrorLines <> "") Then
             Log(3, ErrorLines)
