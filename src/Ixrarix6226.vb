@@ -175,7 +175,9 @@ Public Class Ixrarix6226
         ' While the worker is busy, the new action is only stored. The running DoWork loop picks
         ' it up.
         If CanUpdate Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             ' Kick async worker if not busy.
             If UpdateAsyncWorker.IsBusy = False Then UpdateAsyncWorker.RunWorkerAsync()
             Return True
@@ -187,6 +189,7 @@ Public Class Ixrarix6226
 
     Private RequestedAction As eDriveAction
     Private TmpAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
 
     ' The device bus communication is done through this async worker only.
     ' Otherwise there will be a lot of network errors in the NI Tibus server. 
@@ -199,8 +202,10 @@ Public Class Ixrarix6226
             ' Copy first, then reset to Idle. A request that arrives during the bus update sets
             ' RequestedAction again and makes the loop run once more. Only the latest request is
             ' kept.
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
 
             ' Reset the bus time stopwatch and supervisor timer.
             stpw.Reset()
@@ -214,6 +219,11 @@ Public Class Ixrarix6226
             UpdateDriveBusAsync(TmpAction)
 
         Loop
+    End Sub
+
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        ' A request stored after the loop ended is picked up here.
+        If RequestedAction <> eDriveAction.Idle AndAlso UpdateAsyncWorker.IsBusy = False Then UpdateAsyncWorker.RunWorkerAsync()
     End Sub
 
 
@@ -419,7 +429,7 @@ Public Class Ixrarix6226
 
 #Region "Timer"
     Private WithEvents TickTimer As New System.Windows.Forms.Timer
-    Private WithEvents SupervisorTimer As New System.Windows.Forms.Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As System.ComponentModel.BackgroundWorker
     Private stpw As New Stopwatch
 
@@ -456,7 +466,7 @@ Public Class Ixrarix6226
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(&H400)
         SupervisorTimer.Stop()
     End Sub
@@ -465,6 +475,10 @@ Public Class Ixrarix6226
     ''' Both Disposed handlers run: this one disposes the worker and the other closes WebIo.
     ''' </summary>
     Private Sub Ixrarix6103_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
+        SupervisorTimer.Stop()
+        TickTimer.Dispose()
+        SupervisorTimer.Dispose()
         UpdateAsyncWorker.Dispose()
     End Sub
 End Class
