@@ -51,10 +51,11 @@ Public Class IxrarixCrane6221Config
         Dim myObject As IxrarixCrane6221Config
         Try
             'laden des Dokuments
-            Dim fs As New StreamReader(Filename)
-            Dim ser As New XmlSerializer(GetType(IxrarixCrane6221Config))
-            myObject = CType(ser.Deserialize(fs), IxrarixCrane6221Config)
-            fs.Close()
+            Using fs As New StreamReader(Filename)
+                Dim ser As New XmlSerializer(GetType(IxrarixCrane6221Config))
+                myObject = CType(ser.Deserialize(fs), IxrarixCrane6221Config)
+                fs.Close()
+            End Using
 
             Return myObject
         Catch ex As Exception
@@ -72,10 +73,11 @@ Public Class IxrarixCrane6221Config
         Dim FoPa As Integer = Filename.LastIndexOf("\"c)
         Dim LpName As String = Filename.Substring(FoPa + 1)
 
-        Dim fs As New StreamWriter(Filename)
-        Dim ser As New XmlSerializer(GetType(IxrarixCrane6221Config))
-        ser.Serialize(fs, Me)
-        fs.Close()
+        Using fs As New StreamWriter(Filename)
+            Dim ser As New XmlSerializer(GetType(IxrarixCrane6221Config))
+            ser.Serialize(fs, Me)
+            fs.Close()
+        End Using
 
     End Sub
 
