@@ -62,7 +62,7 @@ Public Class IxrarixCrane6222Config
     Public Shared Function ReadFromFile(ByVal Filename As String, ByRef errs As String) As IxrarixCrane6222Config
 
         Try
-            Dim inStream As New IO.StreamReader(Filename)
+            Using inStream As New IO.StreamReader(Filename)
 
             Dim serializer As New XmlSerializer(GetType(IxrarixCrane6222Config))
             Dim craneConfig As IxrarixCrane6222Config
@@ -70,6 +70,7 @@ Public Class IxrarixCrane6222Config
             craneConfig = CType(serializer.Deserialize(inStream), IxrarixCrane6222Config)
             inStream.Close()
             Return craneConfig
+            End Using
         Catch x As Exception
             errs = "Datei " & Filename & " konnte nicht gelesen werden." & vbNewLine & x.Message
             Return Nothing
