@@ -47,13 +47,14 @@ Public Class IxrarixCrane6223Config
 
   Public Shared Function ReadFromFile(ByVal Filename As String, ByRef errs As String) As IxrarixCrane6223Config
     Try
-      Dim reader As New System.IO.StreamReader(Filename)
+      Using reader As New System.IO.StreamReader(Filename)
       Dim xml As New System.Xml.Serialization.XmlSerializer(GetType(IxrarixCrane6223Config))
       Dim rv As IxrarixCrane6223Config
 
       rv = xml.Deserialize(reader)
       reader.Close()
       Return rv
+      End Using
 
     Catch ex As Exception
       errs = "Datei " & Filename & " konnte nicht gelesen werden." & vbNewLine & ex.Message
