@@ -253,6 +253,13 @@ Partial Public Class IxrarixCraneController
     Loop
   End Sub
 
+  Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+    'A request stored after the loop ended is run here
+    If RequestedAction <> eDriveAction.Idle AndAlso Not (UpdateAsyncWorker.IsBusy) Then
+      UpdateAsyncWorker.RunWorkerAsync()
+    End If
+  End Sub
+
 #End Region
 
 #Region " DriveAction Implementations -> IxrarixCraneController_Selection.vb "
@@ -268,6 +275,7 @@ Partial Public Class IxrarixCraneController
   Private Sub ProcessData(pd As IxrarixProcessData)
 #Region " Process IO data"
     If Not (pd Is Nothing) AndAlso pd.IsValid Then
+      CountProcessDataFailsAfterInit = 0
       Dim Axis As Integer
       For Axis = 0 To mDriveAxis.Count - 1
         ' Keep the previous position before overwriting it; CheckJamAxis compares the two.
@@ -404,8 +412,9 @@ Partial Public Class IxrarixCraneController
           IsCollisionCheckingActive = False
           'Not active --> device is OUT OF GROUP first (disable all collision flags)
           For Axis As Integer = 0 To mDriveAxis.Count - 1
-            ' Only the stop flags are cleared here; wait flags keep their last value.
+            ' Stop and wait flags are both cleared here.
             mDriveAxis(Axis).mCollisionStop = False
+            mDriveAxis(Axis).mCollisionWait = False
           Next
         End If
         EstimateCraneFastRunX(IsCollisionCheckingActive)
@@ -942,7 +951,9 @@ Partial Public Class IxrarixCraneController
         ElseIf CraneStopCountDown = 1 Then
           'GROUP here
           ClearCraneSelectionBits()
-          If ActiveAxis <> -1 Then
+          If Not (GroupX Is Nothing) AndAlso GroupX.IsMoving Then
+            GroupX.IsMoving = False
+          ElseIf ActiveAxis <> -1 Then
             mDriveAxis(ActiveAxis).mIsMoving = False
             mDriveAxis(ActiveAxis).OperatingStopwatch.Stop()
             Debug.WriteLine("S&F IsMoving set FALSE for Axis " & ActiveAxis.ToString)

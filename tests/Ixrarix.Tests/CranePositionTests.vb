@@ -26,23 +26,41 @@ Public Class CranePositionTests
 
     <Fact>
     Public Sub AnUnreachableUnitMakesItsDataInvalidAndTheCraneStops()
-        Using h As New TestHost("CRANE1POS", "CRANE1")
+        Using h As New TestHost("CRANE1POS", "CRANE1", "BR1")
             Dim Pos As RenmeRixler = h.Device("CRANE1POS")
-            Dim Crane As RenmeRixler = h.Device("CRANE1")
+            Dim Cranes As RenmeRixler() = {h.Device("CRANE1"), h.Device("BR1")}
+            Dim UpdateCranes = Sub()
+                                   For Each Crane As RenmeRixler In Cranes
+                                       Assert.True(h.Update(Crane, eDriveAction.GetStatus), Crane.Name)
+                                   Next
+                               End Sub
             Assert.True(h.Update(Pos, eDriveAction.GetStatus))
-            Assert.True(h.Update(Crane, eDriveAction.GetStatus))
-            Assert.Equal(Pos.DriveAxis(0).CurrentPosition, Crane.DriveAxis(0).CurrentPosition)
+            UpdateCranes()
+            Assert.Equal(Pos.DriveAxis(0).CurrentPosition, Cranes(0).DriveAxis(0).CurrentPosition)
+
+            ' Single failed reads between good ones do not add up to a stop.
+            For i = 1 To 4
+                h.Devices.SetSilent(Ip, "01", True)
+                Assert.True(h.Update(Pos, eDriveAction.GetStatus))
+                UpdateCranes()
+                h.Devices.SetSilent(Ip, "01", False)
+                Pos.ClearErrors()
+                Assert.True(h.Update(Pos, eDriveAction.GetStatus))
+                UpdateCranes()
+            Next
 
             h.Devices.SetSilent(Ip, "01", True)
             Assert.True(h.Update(Pos, eDriveAction.GetStatus))
             Assert.True(Pos.HasCommunicationError)
             Assert.False(h.Rix.ProcessDataCrane1.IsValid)
             ' A crane counts failed process data reads and stops with CommError after three.
-            For i = 1 To 5
-                If Not h.Update(Crane, eDriveAction.GetStatus) Then Exit For
+            For Each Crane As RenmeRixler In Cranes
+                For i = 1 To 5
+                    If Not h.Update(Crane, eDriveAction.GetStatus) Then Exit For
+                Next
+                Assert.NotEqual(0UI, Crane.DeviceErrorBits And &H20UI)
+                Assert.False(Crane.CanUpdate)
             Next
-            Assert.NotEqual(0UI, Crane.DeviceErrorBits And &H20UI)
-            Assert.False(Crane.CanUpdate)
         End Using
     End Sub
 
