@@ -54,6 +54,8 @@ Public Class IxrarixWebIo
 
         If Not Response.StartsWith("input;") Then
             errs = "OPNFL Open failed, answer not valid."
+            UdpClient.Close()
+            UdpClient = Nothing
             Exit Sub
         End If
         errs = ""
@@ -62,6 +64,7 @@ Public Class IxrarixWebIo
     Public Sub Close()
         If UdpClient IsNot Nothing Then
             UdpClient.Close()
+            UdpClient = Nothing
         End If
         Return
     End Sub
@@ -115,6 +118,7 @@ Public Class IxrarixWebIo
         If ExclusiveBusAccess.WaitOne(1000) Then
             TxData = System.Text.Encoding.ASCII.GetBytes(Request)
 
+            Try
             'Clear receive buffer in case there are pending bytes
             While UdpClient.Available > 0
                 ReadUdpBuffer = UdpClient.Receive(RemoteEndPoint)
@@ -146,6 +150,10 @@ Public Class IxrarixWebIo
                     End If
                 End If
             End While
+            Catch
+                ExclusiveBusAccess.ReleaseMutex()
+                Throw
+            End Try
         Else
             ' errs is set and the exception is still thrown.
             Response = ""
