@@ -153,7 +153,7 @@ Public Class IxrarixWinch
         ' BUT we can also do SOMETHING here for want of access
         ' to a service tick function.
 
-        If LastReadTimeFaultRegister.Add(TimeSpan.FromSeconds(10)) < Now.TimeOfDay Then
+        If LastReadTimeFaultRegister.Add(TimeSpan.FromSeconds(10)) < Now.TimeOfDay OrElse Now.TimeOfDay < LastReadTimeFaultRegister Then
 
             CheckFaults(errs)
             If errs <> "" Then
