@@ -48,7 +48,7 @@ Public Class IxrarixWinchConfig
         End Try
     End Function
     Public Shared Function ReadFromFile(Filename As String, ByRef errs As String) As IxrarixWinchConfig
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim XmlSerializer As XmlSerializer
         Try
             ' ".xml" is always appended, so pass the name without an extension. For example, "cfg"
@@ -59,6 +59,7 @@ Public Class IxrarixWinchConfig
             sr.Close()
             Return retVal
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             errs = "Datei " & Filename & " konnte nicht gelesen werden." & vbCrLf & ex.Message
             Return Nothing
         End Try
@@ -137,7 +138,7 @@ Public Class IxrarixWinchConfig
             Return
         End If
         ' Read fixed delimiter [Reg]Val
-        If la(0).Substring(0, 1) <> "[" OrElse la(0).Substring(5, 1) <> "]" Then
+        If la(0).Length < 6 OrElse la(0).Substring(0, 1) <> "[" OrElse la(0).Substring(5, 1) <> "]" Then
             errs = "DECIS Decode inverter setting string failed, missing or misplaced []."
             Setting = Nothing
             Return
@@ -172,11 +173,16 @@ Public Class IxrarixWinchConfig
         If la.Length > 1 Then
             ' Options may appear in any order. A later M option overrides an earlier one.
             For i As Integer = 1 To la.Length - 1
+                If la(i).Length < 2 Then
+                    errs = "DECIS Decode inverter setting string failed, missing or incomplete option."
+                    Setting = Nothing
+                    Exit For
+                End If
                 ' read mask definition
                 If la(i).Substring(0, 1) = "M" Then
                     ' The mask must be written exactly as M{XXXX}, with 4 hex digits and '}' at
                     ' index 6.
-                    If la(i).Substring(1, 1) <> "{" OrElse la(i).Substring(6, 1) <> "}" Then
+                    If la(i).Length < 7 OrElse la(i).Substring(1, 1) <> "{" OrElse la(i).Substring(6, 1) <> "}" Then
                         errs = "DECIS Decode inverter setting string failed, missing {}."
                         Setting = Nothing
                         ' After an error the Sub still returns normally, so callers must test

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Rules the device jobs rest on: the facility file, points, collision volumes, the scaling
-''' polynomial and the drive recorder.
+''' polynomial, the drive recorder and the inverter setting strings.
 ''' </summary>
 Public Class CoreRulesTests
 
@@ -93,6 +93,16 @@ Public Class CoreRulesTests
         Finally
             Directory.Delete(Dir, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub MalformedInverterSettingStringsAreReportedNotThrown()
+        For Each s As String In {"", "[00A1]100%", "[00A1]100%M{00F"}
+            Dim Setting As InverterSetting
+            Dim errs As String = ""
+            Call New IxrarixWinchConfig().DecodeSettingString(s, Setting, errs)
+            Assert.StartsWith("DECIS", errs)
+        Next
     End Sub
 
 End Class
