@@ -331,7 +331,7 @@ Partial Friend Class Ixrarix6103D
 
 #Region "XML Configuration Group"
 
-    Private WithEvents SupervisorTimer As New Windows.Forms.Timer '  To detect Update Timeouts.
+    Private WithEvents SupervisorTimer As New System.Timers.Timer '  To detect Update Timeouts.
 
 
     Private MustUsePolynomScaling As Boolean = False

@@ -2,7 +2,7 @@ Friend Class Ixrarix6105S
     Inherits RenmeRixlerBase
 
     Private WithEvents StopTimer As New Timer
-    Private WithEvents SupervisorTimer As New Timer
+    Private WithEvents SupervisorTimer As New System.Timers.Timer
     Private WithEvents UpdateAsyncWorker As System.ComponentModel.BackgroundWorker
     ''' <summary>
     ''' Reported as mFirmware as a constant; it is not read from the device.
@@ -768,7 +768,7 @@ Friend Class Ixrarix6105S
     ''' <summary>
     ''' Fires only if an update pass has not stopped it within its interval.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceErrorBits.ProcessSupervision)
         SupervisorTimer.Stop()
     End Sub

@@ -193,7 +193,7 @@ Partial Public Class Ixrarix6108
         ' stopwatch of the host passes (.2.vb).
         TickTimer = New Timer
         TickTimer.Interval = 1000
-        SupervisorTimer = New Timer
+        SupervisorTimer = New System.Timers.Timer
         SupervisorTimer.Interval = 1000
         UpdateAsyncWorker = New System.ComponentModel.BackgroundWorker
         stpw = New Stopwatch

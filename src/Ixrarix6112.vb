@@ -16,7 +16,7 @@ Partial Public Class Ixrarix6112
 
     WithEvents TickTimer As New Timer
     WithEvents StatusIndicatorTimer As New Timer
-    WithEvents SupervisorTimer As New Timer
+    WithEvents SupervisorTimer As New System.Timers.Timer
     WithEvents UpdateAsyncWorker As BackgroundWorker
     Dim MotorCurrent As Int16
     Dim stpw As New Stopwatch
@@ -968,7 +968,7 @@ Partial Public Class Ixrarix6112
     End Sub
 
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Tick
+    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(1024UI)
         ' Stopping on the first tick sets error 1024 once per watchdog start.
         SupervisorTimer.Stop()
