@@ -33,6 +33,7 @@ Partial Class Ixrarix6103
 
 
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
     Private MouseIsDownOverButton10 As Boolean = False
 
@@ -308,7 +309,9 @@ Partial Class Ixrarix6103
     Public Overrides Function UpdateDrive(ByVal Action As eDriveAction) As Boolean
         If Not CanUpdate Then Return False
 
-        RequestedAction = Action
+        SyncLock ActionLock
+            RequestedAction = Action
+        End SyncLock
         ' When the worker is busy the request is not lost, because the running DoWork loop reads
         ' RequestedAction again after finishing its current action, or the completion handler
         ' starts the worker again.
@@ -324,8 +327,10 @@ Partial Class Ixrarix6103
         ' further pass. Only the most recent of them runs, and the loop ends when no new request
         ' arrived.
         Do Until RequestedAction = eDriveAction.Idle
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
 
             '   Initialize timeout watchdog
             stpw.Reset()

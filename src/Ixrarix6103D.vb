@@ -19,6 +19,7 @@ Partial Friend Class Ixrarix6103D
     Private MustUpdateGuiAfterReadConfig As Boolean = False
 
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     Private mFeatureBitsFront As Byte
@@ -539,7 +540,9 @@ Partial Friend Class Ixrarix6103D
 
         '----- Update the values from the GUI (from operator) to the hardware --------------------
         If CanUpdate = True Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             ' A busy worker is not restarted; its loop picks up the new RequestedAction after the
             ' current pass. True is returned in both cases.
             If UpdateAsyncWorker.IsBusy = False Then
@@ -555,11 +558,13 @@ Partial Friend Class Ixrarix6103D
     Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
 
         Do Until RequestedAction = eDriveAction.Idle
-            TmpAction = RequestedAction
-            ' Resetting to Idle before the pass lets a request that arrives during the bus
-            ' sequence start another pass. Several requests during one pass collapse into the last
-            ' one.
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                ' Resetting to Idle before the pass lets a request that arrives during the bus
+                ' sequence start another pass. Several requests during one pass collapse into the last
+                ' one.
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
 
             '  Send commands directly when possible (Workerthread exists until entire sequence of values is written)
             stpw.Reset()            '10-03-27

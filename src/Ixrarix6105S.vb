@@ -84,6 +84,7 @@ Friend Class Ixrarix6105S
     ''' action in progress.
     ''' </summary>
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     Public Overrides Property Enabled() As Boolean
@@ -326,7 +327,9 @@ Friend Class Ixrarix6105S
     ''' </summary>
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
         If CanUpdate Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             If Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
             Return True
         End If
@@ -340,8 +343,10 @@ Friend Class Ixrarix6105S
     Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
         Try
             While RequestedAction <> eDriveAction.Idle
-                TmpAction = RequestedAction
-                RequestedAction = eDriveAction.Idle
+                SyncLock ActionLock
+                    TmpAction = RequestedAction
+                    RequestedAction = eDriveAction.Idle
+                End SyncLock
                 stpw.Reset()
                 stpw.Start()
                 SupervisorTimer.Interval = 1000

@@ -151,7 +151,9 @@ Partial Public Class Ixrarix6108
         ' When the worker is already busy, only RequestedAction is overwritten and the running
         ' loop picks it up. True means the request was accepted, not that it has been executed.
         If CanUpdate Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             If Not UpdateAsyncWorker.IsBusy Then
                 UpdateAsyncWorker.RunWorkerAsync()
             End If
@@ -170,8 +172,10 @@ Partial Public Class Ixrarix6108
         ' pass then triggers one more loop. Requests that arrive together collapse into the last
         ' one written.
         Do Until RequestedAction = eDriveAction.Idle
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset()
             stpw.Start()
             ' The supervisor timer watches each bus pass with a one-second limit. It is stopped

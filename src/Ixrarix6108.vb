@@ -170,6 +170,7 @@ Partial Public Class Ixrarix6108
     ''' eDriveAction.
     ''' </summary>
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     ''' <summary>

@@ -141,7 +141,9 @@ Partial Public Class Ixrarix6109
         ' CanUpdate auswerten und nur dann weiter tun.
 
         If CanUpdate Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
 
             ' If the worker is busy, its loop picks up the new RequestedAction, so no second start
             ' is needed.
@@ -160,8 +162,10 @@ Partial Public Class Ixrarix6109
         ' Each pass takes the latest request and resets it to Idle. Requests made while a cycle
         ' runs are merged, and only the last one runs. The loop ends when no new request came in.
         While RequestedAction <> eDriveAction.Idle
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset()
             stpw.Start()
             ' If the cycle has not stopped the timer within 1000 ms, the tick sets device error
@@ -177,6 +181,7 @@ Partial Public Class Ixrarix6109
 #Region "Updatestates Async"
 
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     Private Sub UpdateDriveBusAsync(ByVal Action As eDriveAction)

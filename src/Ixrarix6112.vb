@@ -22,6 +22,7 @@ Partial Public Class Ixrarix6112
     Dim stpw As New Stopwatch
     Friend MouseIsDownOverButton8 As Boolean = False
     Dim RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Dim TmpAction As eDriveAction
 
     Dim MouseIsDownOverButton10 As Boolean = False
@@ -360,7 +361,9 @@ Partial Public Class Ixrarix6112
 
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
         If Me.CanUpdate Then
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             If Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
             Return True
         Else
@@ -373,10 +376,12 @@ Partial Public Class Ixrarix6112
         ' worker is busy, so a request that arrives during a pass replaces any earlier one and is
         ' run on the next loop turn.
         While Not RequestedAction = eDriveAction.Idle
-            TmpAction = RequestedAction
-            ' The action is reset to Idle before the bus exchange, so a request set during
-            ' UpdateDriveBusAsync keeps the loop running for one more pass instead of being lost.
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                ' The action is reset to Idle before the bus exchange, so a request set during
+                ' UpdateDriveBusAsync keeps the loop running for one more pass instead of being lost.
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset() : stpw.Start()
             ' Watchdog for one pass: if the pass does not reach SupervisorTimer.Stop within 1000
             ' ms, the tick sets device error 1024. On an exception the Stop is skipped, so error

@@ -21,6 +21,7 @@ Public Class Ixrarix6114
     Private IsFeatureLimSwitchEnabled As Boolean
     Private BusTask As Threading.Tasks.Task
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     Public Enum eOperatorRequest
@@ -328,7 +329,9 @@ Public Class Ixrarix6114
         ' and is taken by the DoWork loop, and True is still returned.
         If Me.CanUpdate = True Then
 
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
 
             If UpdateAsyncWorker.IsBusy = False Then
                 UpdateAsyncWorker.RunWorkerAsync()
@@ -350,8 +353,10 @@ Public Class Ixrarix6114
         ' request arrived during the pass.
         Do Until RequestedAction = eDriveAction.Idle
 
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
 
             stpw.Reset()
             stpw.Start()

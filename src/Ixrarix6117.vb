@@ -30,6 +30,7 @@ Public Class Ixrarix6117
     Private stpw As New Stopwatch
 
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
 
 #End Region
 
@@ -465,7 +466,9 @@ Public Class Ixrarix6117
 
         If Not CanUpdate Then Return False
 
-        RequestedAction = Action
+        SyncLock ActionLock
+            RequestedAction = Action
+        End SyncLock
 
         ' Requests are coalesced. Only the latest action is kept, and a running worker picks it up
         ' in its loop.
@@ -483,8 +486,10 @@ Public Class Ixrarix6117
     Private Sub UpdateAsyncWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateAsyncWorker.DoWork
         ' Loops until no new action arrived during the previous cycle.
         Do While RequestedAction <> eDriveAction.Idle
-            TmpAction = RequestedAction
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset()
             stpw.Start()
             ' Armed for 1000 ms per cycle and stopped at the end of a cycle without an exception.

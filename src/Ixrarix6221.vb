@@ -296,6 +296,7 @@ Public Class Ixrarix6221
     End Sub
 
     Private RequestedAction As eDriveAction
+    Private ReadOnly ActionLock As New Object
     Private TmpAction As eDriveAction
 
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
@@ -303,7 +304,9 @@ Public Class Ixrarix6221
         If CanUpdate Then
             ' Only the latest request is kept. If the worker is already running, its loop picks
             ' the request up, and True is returned even though nothing has run yet.
-            RequestedAction = Action
+            SyncLock ActionLock
+                RequestedAction = Action
+            End SyncLock
             If Not UpdateAsyncWorker.IsBusy Then
                 UpdateAsyncWorker.RunWorkerAsync()
             End If
@@ -319,10 +322,12 @@ Public Class Ixrarix6221
             ' BTW: ein Loop, bei dem die Loop-Exit-Bedingung gleich zu Anfang des Loops geprüft wird, nennt man 
             '   in der Informatik auch "abweisender Loop". Handelt es sich an dieser Stelle um einen Loop im 
             '   Verständnis der Informatik oder wird ein "Loop" im Sinne des Unternehmer-Deutschs gemeint?
-            TmpAction = RequestedAction
-            ' Reset before processing, so a request that arrives during this update makes the loop
-            ' run once more.
-            RequestedAction = eDriveAction.Idle
+            SyncLock ActionLock
+                TmpAction = RequestedAction
+                ' Reset before processing, so a request that arrives during this update makes the loop
+                ' run once more.
+                RequestedAction = eDriveAction.Idle
+            End SyncLock
             stpw.Reset()
             stpw.Start()
             ' Stopped at the end of a successful update. If the update throws, the timer keeps

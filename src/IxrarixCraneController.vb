@@ -218,6 +218,7 @@ Partial Public Class IxrarixCraneController
 
   Private WithEvents UpdateAsyncWorker As BackgroundWorker
   Private RequestedAction As eDriveAction
+  Private ReadOnly ActionLock As New Object
   Private TmpAction As eDriveAction
   ''' <summary>
   ''' Only the latest requested action is kept. A request made while the worker is busy overwrites
@@ -229,7 +230,9 @@ Partial Public Class IxrarixCraneController
       Return False
     Else
       'Do the time-critical updates inside the backgroundworker thread...
-      RequestedAction = Action
+      SyncLock ActionLock
+        RequestedAction = Action
+      End SyncLock
       If Not (UpdateAsyncWorker.IsBusy) Then
         UpdateAsyncWorker.RunWorkerAsync()
       End If
@@ -242,8 +245,10 @@ Partial Public Class IxrarixCraneController
     'Calling the UpdateDriveBusAsync directly could cause multiple (missing) calls
     'because of parallel calls of the background worker!
     Do Until RequestedAction = Ixrarix.eDriveAction.Idle
-      TmpAction = RequestedAction
-      RequestedAction = eDriveAction.Idle
+      SyncLock ActionLock
+        TmpAction = RequestedAction
+        RequestedAction = eDriveAction.Idle
+      End SyncLock
       ' Measures the whole update for mBusTimeForStatusUpdate.
       stpw.Reset()
       stpw.Start()
