@@ -577,6 +577,10 @@ Partial Friend Class Ixrarix6103D
         Loop
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(ByVal Action As eDriveAction)
 
         ' Set positions are sent before the action, so the device holds the new set position

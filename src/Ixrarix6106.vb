@@ -230,6 +230,10 @@ Partial Friend Class Ixrarix6106
         Loop
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(ByVal Action As eDriveAction)
         Try
             '---------------------------------------------------------------------------------------------------------------

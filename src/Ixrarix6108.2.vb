@@ -188,6 +188,10 @@ Partial Public Class Ixrarix6108
 
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(ByVal Action As eDriveAction)
 
         Try

@@ -176,6 +176,10 @@ Partial Public Class Ixrarix6109
         End While
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
 #End Region
 
 #Region "Updatestates Async"

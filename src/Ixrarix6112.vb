@@ -393,6 +393,10 @@ Partial Public Class Ixrarix6112
         End While
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(Action As eDriveAction)
         Try
             If mDriveAxis(0).SetPositionChangeFlag Then

@@ -338,6 +338,10 @@ Public Class Ixrarix6221
         Loop
     End Sub
 
+    Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
+        If RequestedAction <> eDriveAction.Idle Then UpdateAsyncWorker.RunWorkerAsync()
+    End Sub
+
     Private Sub UpdateDriveBusAsync(Action As eDriveAction)
         Dim FinalError As Boolean
         Dim ButtonDeadmanState As eDeadmanState
