@@ -779,6 +779,7 @@ Friend Class Ixrarix6105S
     End Sub
 
     Private Sub Ixrarix6105S_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
     End Sub
 End Class

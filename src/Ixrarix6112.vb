@@ -984,6 +984,7 @@ Partial Public Class Ixrarix6112
     End Sub
 
     Private Sub Ixrarix6112_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
     End Sub
 

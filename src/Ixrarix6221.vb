@@ -968,6 +968,7 @@ Public Class Ixrarix6221
     End Sub
 
     Private Sub Ixrarix6221_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        TickTimer.Stop()
         UpdateAsyncWorker.Dispose()
         DeadmanTimer.Dispose()
         SupervisorTimer.Dispose()
