@@ -728,7 +728,7 @@ Partial Friend Class Ixrarix6103D
         ' converted above.
         LastRdcfAnswerFront = ans                        '09-10-21
         MustUpdateGuiAfterReadConfig = True
-        Panel1.Invalidate()
+        Invalidate()
     End Sub
     Private Sub DeviceReadConfigRear()
 
@@ -762,7 +762,7 @@ Partial Friend Class Ixrarix6103D
         End If
         LastRdcfAnswerRear = ans                         '09-10-21
         MustUpdateGuiAfterReadConfig = True
-        Panel1.Invalidate()
+        Invalidate()
     End Sub
 
     ''' <summary>

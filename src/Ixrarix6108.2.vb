@@ -367,7 +367,7 @@ Partial Public Class Ixrarix6108
             ' (4-11 and 30-37) later, during the paint pass.
             LastRdcfAnswer = ans
             MustUpdateGuiAfterReadConfig = True
-            Panel1.Invalidate()
+            Invalidate()
 
         End If
     End Sub
@@ -422,7 +422,7 @@ Partial Public Class Ixrarix6108
             PotRawT = UShort.Parse(ans.Substring(8, 4), Globalization.NumberStyles.AllowHexSpecifier)
 
             MustUpdateGuiAfterGetStatus = True
-            Panel1.Invalidate()
+            Invalidate()
         End If
     End Sub
 

@@ -496,7 +496,7 @@ Partial Public Class Ixrarix6112
 
         LastRdcfAnswer = ans
         MustUpdateGuiAfterReadConfig = True
-        Panel1.Invalidate()
+        Invalidate()
     End Sub
 
 
