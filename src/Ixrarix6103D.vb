@@ -44,8 +44,9 @@ Partial Friend Class Ixrarix6103D
         Dim ErrAns As String = ""
         mComInterface.RemoteCmd("#" & mBusAddressFront & "GMDV" & vbLf, ans, ErrAns)
         Log(-1, ans & vbCrLf)
-        ' Parse-and-format normalizes each 4-digit hex field to upper case with leading zeros. An
-        ' answer shorter than 8 characters or holding non-hex text throws.
+        If ErrAns <> "" OrElse ans.Length < 8 Then Log(3, ErrAns & vbCrLf) : Exit Sub
+        ' Parse-and-format normalizes each 4-digit hex field to upper case with leading zeros. A
+        ' bus error or an answer shorter than 8 characters is logged above and shows nothing.
         Label6.Text = UInt16.Parse(ans.Substring(0, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
         Label7.Text = UInt16.Parse(ans.Substring(4, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
     End Sub
@@ -55,6 +56,7 @@ Partial Friend Class Ixrarix6103D
         Dim ErrAns As String = ""
         mComInterface.RemoteCmd("#" & mBusAddressRear & "GMDV" & vbLf, ans, ErrAns)
         Log(-1, ans & vbCrLf)
+        If ErrAns <> "" OrElse ans.Length < 8 Then Log(3, ErrAns & vbCrLf) : Exit Sub
         Label8.Text = UInt16.Parse(ans.Substring(0, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
         Label5.Text = UInt16.Parse(ans.Substring(4, 4), Globalization.NumberStyles.AllowHexSpecifier).ToString("X04")
     End Sub

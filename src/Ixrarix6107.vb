@@ -31,9 +31,10 @@ Public Class Ixrarix6107
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim a1 As String = ""
         Dim a2 As String = ""
-        ' GMDV answer: two hex chars, then three 4-char words, 14 chars in all. A shorter answer
-        ' throws in Substring.
+        ' GMDV answer: two hex chars, then three 4-char words, 14 chars in all. A bus error or a
+        ' shorter answer is logged and shows nothing.
         mComInterface.RemoteCmd("#" & mBusAddress & "GMDV" & vbLf, a1, a2)  '#01GMDV
+        If a2 <> "" OrElse a1.Length < 14 Then Log(eLogType.Error, a2 & a1 & vbCrLf) : Exit Sub
         Label5.Text = (Byte.Parse(a1.Substring(0, 2), Globalization.NumberStyles.AllowHexSpecifier)).ToString("X02")
         Label6.Text = (UShort.Parse(a1.Substring(2, 4), Globalization.NumberStyles.AllowHexSpecifier)).ToString("X04")
         Label7.Text = (UShort.Parse(a1.Substring(6, 4), Globalization.NumberStyles.AllowHexSpecifier)).ToString("X04")
