@@ -962,6 +962,7 @@ Partial Class Ixrarix6103
         '   Byte Data - device number, must transmit all fields from rdcf including WriteProtect-Byte
 
         ' FeatureBits
+        Try
         tmp1 = Byte.Parse(TextBox13.Text)
         s1 = s1 & tmp1.ToString("X02")
         ' WriteProtect
@@ -999,6 +1000,10 @@ Partial Class Ixrarix6103
         ' Geometric DriveAxisCount
         s1 = s1 & "00"
 
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" & mBusAddress & "WRCF" & s1 & vbLf, ans, ans_err)
         Log(eLogLevel.Info, ans & vbNewLine)
         If ans_err <> "" Then

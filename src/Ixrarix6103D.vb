@@ -127,6 +127,7 @@ Partial Friend Class Ixrarix6103D
         ' 16-bit words at 18, 22, 26 (min), 30 (max) and 34 (park). The tolerance byte sits at 38,
         ' then zeros from 40 to 45, for 46 characters in all. TextBox13 holds the feature bits in
         ' decimal, so 200 is sent as "C8", and more than 255 throws before anything is sent.
+        Try
         b = Byte.Parse(TextBox13.Text)
         cmd = cmd & b.ToString("X02")
         cmd = cmd & "00"
@@ -153,6 +154,10 @@ Partial Friend Class Ixrarix6103D
         cmd = cmd & b.ToString("X02")
         cmd = cmd & "0000" 'intensity 10-04-08
         cmd = cmd & "00" 'Dummy LEDDIV 10-05-26
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" & mBusAddressFront & "WRCF" & cmd & vbLf, ans, ErrAns)
         Log(-1, ans & vbCrLf)
         ' STCF is sent only after WRCF was answered with exactly "OK" and no transport error, so a
@@ -174,6 +179,7 @@ Partial Friend Class Ixrarix6103D
         Dim i As Short
         '
         '
+        Try
         b = Byte.Parse(TextBox1.Text)
         cmd = cmd & b.ToString("X02")
         cmd = cmd & "00"
@@ -199,6 +205,10 @@ Partial Friend Class Ixrarix6103D
         cmd = cmd & "00" 'Dummy LEDDIV 10-05-26
         '
         '
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" & mBusAddressRear & "WRCF" & cmd & vbLf, ans, ErrAns)
         Log(-1, ans & vbCrLf)
         If ErrAns = "" AndAlso ans = "OK" Then

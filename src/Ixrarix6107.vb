@@ -102,7 +102,13 @@ Public Class Ixrarix6107
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Dim Ansx As String = ""
         Dim ErrCmd As String = ""
-        Dim Config As String = GuiToConfigString()
+        Dim Config As String
+        Try
+            Config = GuiToConfigString()
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" & mBusAddress & "WRCF" & Config & vbLf, Ansx, ErrCmd)
         ' STCF is sent only after WRCF returned "OK" with no error text. The message box appears
         ' only when STCF also answers "OK".

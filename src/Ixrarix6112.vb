@@ -80,6 +80,7 @@ Partial Public Class Ixrarix6112
         Dim pCmd As String = "0F"
         ' Non-numeric text, or a value outside Byte/Int16 range, throws here before anything is
         ' sent.
+        Try
         FeatureBits = Byte.Parse(TextBox13.Text)
         pCmd += FeatureBits.ToString("X02")
 
@@ -99,6 +100,10 @@ Partial Public Class Ixrarix6112
         pCmd += "0000"
         pCmd += "00"
 
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" + mBusAddress + "WRCF" + pCmd + vbLf, ans, err)
         If Not err = "" Then
             Log(3, err + vbCrLf)

@@ -163,6 +163,7 @@ Public Class Ixrarix6114
 
         ' Byte.Parse throws for empty text or values outside 0..255. Nothing has been sent at that
         ' point.
+        Try
         ByteVal = Byte.Parse(TextBox13.Text)
 
         ' After "11" come the feature byte, then Offset, Scale, MinPos, MaxPos and ParkPos as four
@@ -181,6 +182,10 @@ Public Class Ixrarix6114
         ConfigValue += "0000"
         ConfigValue += "00"
 
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" + mBusAddress + "WRCF" + ConfigValue + Chr(10), RemoteAnswer, RemoteError)
         Log(-1, RemoteAnswer + vbCrLf)
 

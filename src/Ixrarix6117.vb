@@ -115,7 +115,13 @@ Public Class Ixrarix6117
         Dim Answer As String = ""
         Dim Err As String = ""
 
-        Dim v As String = GuiToConfigString()
+        Dim v As String
+        Try
+            v = GuiToConfigString()
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid config value: " & ex.Message)
+            Return
+        End Try
         mComInterface.RemoteCmd("#" + mBusAddress + "WRCF" + v + vbLf, Answer, Err)
 
         If Err = "" AndAlso Answer = "OK" Then
