@@ -514,7 +514,7 @@ Partial Friend Class Ixrarix6103D
         MustUpdateGuiAfterInitialize = True
         Me.Invalidate()
         '
-        ClearDeviceError(512UI)
+        If Not mHasCommunicationError Then ClearDeviceError(512UI)
     End Sub
 
     Public Overrides Sub ClearErrors()  '  Try to fix all possible internal errors (EnableDevice, ClearStatus etc)

@@ -162,9 +162,9 @@ Partial Friend Class Ixrarix6106
         If (mDriveAxis(0).mParkPosition < mDriveAxis(0).mMinPos) OrElse (mDriveAxis(0).mParkPosition > mDriveAxis(0).mMaxPos) Then Me.SetDeviceError(RenmeRixlerBase.eErrorBits.InvalidParkPosition)
         MustUpdateGuiAfterInitialize = True
         Invalidate()
-        ' Cleared only after config and status were read. An IDFY error exits earlier and leaves
-        ' DriveNotInitialized set.
-        Me.ClearDeviceError(RenmeRixlerBase.eErrorBits.DriveNotInitialized)
+        ' Cleared only after config and status were read without a bus error. An IDFY error exits
+        ' earlier and leaves DriveNotInitialized set.
+        If Not mHasCommunicationError Then Me.ClearDeviceError(RenmeRixlerBase.eErrorBits.DriveNotInitialized)
     End Sub
 
     ''' <summary>

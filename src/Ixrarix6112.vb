@@ -343,7 +343,7 @@ Partial Public Class Ixrarix6112
         Me.MustUpdateGuiAfterInitialize = True
         Me.Invalidate()
 
-        ClearDeviceError(512UI)
+        If Not mHasCommunicationError Then ClearDeviceError(512UI)
 
     End Sub
 
