@@ -226,6 +226,7 @@ Partial Class Ixrarix6103
         ' happen on this task, and ConstructorRuns is cleared only when all of them have run.
         Dim t1 As New System.Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
         t1.Start()
+        t1.ContinueWith(Sub(ft) Log(eLogLevel.ErrorMessage, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
     End Sub
 
     Private Sub InitializeBusHardwareAsync()

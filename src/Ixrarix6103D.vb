@@ -456,6 +456,7 @@ Partial Friend Class Ixrarix6103D
         ' Invalidate, and an exception inside it stays in the task instead of reaching the caller.
         Dim InitializationThread As Threading.Tasks.Task = New Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
         InitializationThread.Start()
+        InitializationThread.ContinueWith(Sub(ft) Log(3, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
     End Sub
 
     Private Sub InitializeBusHardwareAsync()

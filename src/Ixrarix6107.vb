@@ -359,6 +359,7 @@ Public Class Ixrarix6107
         mHasCommunicationError = False
         Dim HardwareIniTask As New System.Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
         HardwareIniTask.Start()
+        HardwareIniTask.ContinueWith(Sub(ft) Log(eLogType.Error, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
     End Sub
 
     Private Sub InitializeBusHardwareAsync()

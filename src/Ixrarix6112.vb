@@ -318,6 +318,7 @@ Partial Public Class Ixrarix6112
         Dim InitTask As New Threading.Tasks.Task(AddressOf InitializeBusHardwareAsync)
 
         InitTask.Start()
+        InitTask.ContinueWith(Sub(ft) Log(3, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
     End Sub
 
     Private Sub InitializeBusHardwareAsync()

@@ -267,6 +267,7 @@ Public Class Ixrarix6114
         ' model mismatch included, stays in the task and does not reach the caller.
         InitTask = New Threading.Tasks.Task(New Action(AddressOf InitializeBusHardwareAsync))
         InitTask.Start()
+        InitTask.ContinueWith(Sub(ft) Log(3, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
 
     End Sub
 

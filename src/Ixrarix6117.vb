@@ -407,6 +407,7 @@ Public Class Ixrarix6117
         ' answered. NotInitialized stays set until that task completes.
         Dim t As Task = New Task(AddressOf InitializeBusHardwareAsync)
         t.Start()
+        t.ContinueWith(Sub(ft) Log(3, ft.Exception.InnerException.Message & vbCrLf), Threading.Tasks.TaskContinuationOptions.OnlyOnFaulted)
 
     End Sub
 
