@@ -366,6 +366,7 @@ Public Class Ixrarix6221
                 ProcessDataReader.Invoke(ProcessData)
 
                 If Not ProcessData Is Nothing AndAlso ProcessData.IsValid Then
+                    CountProcessDataFailsAfterInit = 0
                     For I As Integer = 0 To mDriveAxis.Count - 1
                         ' After this shift, LastLastPosition lies two reads behind the value
                         ' stored below.
@@ -395,9 +396,8 @@ Public Class Ixrarix6221
                         DoOnceInitSetPosGui = True
                     End If
                 Else
-                    ' Counts failures since Initialize, not consecutive ones, and saturates at
-                    ' 255. The fourth failure sets &H20, which stays set until the device error is
-                    ' cleared.
+                    ' Counts failures since the last valid read and saturates at 255. The fourth
+                    ' failure in a row sets &H20, which stays set until the device error is cleared.
                     If CountProcessDataFailsAfterInit < 255 Then CountProcessDataFailsAfterInit += CByte(1UI)
                     If CountProcessDataFailsAfterInit > 3 Then SetDeviceError(&H20UI)
                 End If
