@@ -85,11 +85,12 @@ Public Class IxrarixCrane6222Config
 
 
         ' An existing file is overwritten.
-        Dim outStream As New IO.StreamWriter(Filename)
+        Using outStream As New IO.StreamWriter(Filename)
 
         Dim serializer As New XmlSerializer(GetType(IxrarixCrane6222Config))
         serializer.Serialize(outStream, Me)
         outStream.Close()
+        End Using
 
     End Sub
 

@@ -73,9 +73,11 @@ Public Class IxrarixCrane6223Config
 
     ' Overwrites an existing file; unlike the readers, errors here reach the caller.
     writer = New System.IO.StreamWriter(Filename)
+    Using writer
     xml = New System.Xml.Serialization.XmlSerializer(GetType(IxrarixCrane6223Config))
     xml.Serialize(writer, Me)
     writer.Close()
+    End Using
   End Sub
 
 End Class

@@ -38,11 +38,12 @@ Public Class IxrarixTestFacility
     ''' </summary>
     Public Shared Function ReadFromFile(Filename As String, Optional ByRef errs As String = "") As IxrarixTestFacility
         Try
-            Dim DriveFile As New StreamReader(Filename & ".xml")
+            Using DriveFile As New StreamReader(Filename & ".xml")
             Dim Deserializer As New XmlSerializer(GetType(IxrarixTestFacility))
             Dim Result As IxrarixTestFacility = DirectCast(Deserializer.Deserialize(DriveFile), IxrarixTestFacility)
             DriveFile.Close()
             Return Result
+            End Using
         Catch ex As Exception
             Dim InnerMessage As String = ""
             If ex.InnerException IsNot Nothing Then
@@ -58,10 +59,11 @@ Public Class IxrarixTestFacility
         Dim Name As String = Filename.Substring(i + 1)
 
         ' Appends ".xml" and overwrites an existing file of that name.
-        Dim DriveFile As New StreamWriter(Filename & ".xml")
+        Using DriveFile As New StreamWriter(Filename & ".xml")
         Dim Serializer As New XmlSerializer(GetType(IxrarixTestFacility))
         Serializer.Serialize(DriveFile, Me)
         DriveFile.Close()
+        End Using
 
     End Sub
 End Class

@@ -79,9 +79,11 @@ Public Class IxrarixWinchConfig
         ' This creates the file or overwrites an existing one. Unlike the readers, write errors
         ' reach the caller as exceptions.
         sw = New StreamWriter(Filename & ".xml")
+        Using sw
         XmlSerializer = New XmlSerializer(GetType(IxrarixWinchConfig))
         XmlSerializer.Serialize(sw, Me)
         sw.Close()
+        End Using
     End Sub
     ''' <summary>
     ''' SettingsStrings must not be Nothing, and errs must be "" on entry. Any text already in errs
