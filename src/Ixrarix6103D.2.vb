@@ -532,7 +532,7 @@ Partial Class Ixrarix6103D
     ''' <summary>
     ''' Yellow marks text that the Set button will ignore.
     ''' </summary>
-    Private Sub TextBox14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox17.TextChanged
+    Private Sub TextBox17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox17.TextChanged
         Dim IValue As Integer
         If Integer.TryParse(TextBox17.Text, IValue) Then
             TextBox17.BackColor = SystemColors.Window
@@ -545,14 +545,14 @@ Partial Class Ixrarix6103D
     ''' The step buttons only edit the text, by +100, +500, -100 or -500. They do not clamp and send
     ''' nothing until Set is pressed.
     ''' </summary>
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
+    Private Sub Button30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
         Dim IValue As Integer
         If Integer.TryParse(TextBox17.Text, IValue) Then
             TextBox17.Text = (IValue + 100).ToString
         End If
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
+    Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
         Dim IValue As Integer
         If Integer.TryParse(TextBox17.Text, IValue) Then
             TextBox17.Text = (IValue + 500).ToString
@@ -884,7 +884,7 @@ Partial Class Ixrarix6103D
         SupervisorTimer.Stop()
     End Sub
 
-    Private Sub Ixrarix6103_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub Ixrarix6103D_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' A disposed panel's ticks would keep polling the bus.
         TickTimer.Stop()
         UpdateAsyncWorker.Dispose()

@@ -758,7 +758,7 @@ Friend Class Ixrarix6105S
     ''' Flags set on worker threads are consumed here on the UI thread. Drive buttons are enabled
     ''' only with S4 set and the control enabled.
     ''' </summary>
-    Private Sub Ixrarix6105_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
+    Private Sub Ixrarix6105S_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
         If MustUpdateGuiAfterInitialize Then
             MustUpdateGuiAfterInitialize = False
             TextBox14.Text = mDriveAxis(0).CurrentPosition.ToString

@@ -919,7 +919,7 @@ Public Class Ixrarix6221
         If Label1.BackColor = Color.YellowGreen Then Label1.BackColor = SystemColors.Control Else Label1.BackColor = Color.YellowGreen
     End Sub
 
-    Private Sub Ixrarix6223_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+    Private Sub Ixrarix6221_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         ' GUI changes are made in Paint from flags, because UpdateWebIo and the bus update only
         ' call Invalidate.
         If MustUpdateWebIOGuiAfterGetStatus Then

@@ -1264,7 +1264,7 @@ Public Class Ixrarix6223
         End If
     End Sub
 
-    Private Sub Ixrarix6222_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub Ixrarix6223_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim K1ValueChanged As Boolean
         ' Checkboxes are updated here on the UI thread. Setting an output checkbox raises its
         ' CheckedChanged handler, which writes the same bit back, so the output word does not

@@ -474,7 +474,7 @@ Public Class Ixrarix6226
     ''' <summary>
     ''' Both Disposed handlers run: this one disposes the worker and the other closes WebIo.
     ''' </summary>
-    Private Sub Ixrarix6103_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+    Private Sub Ixrarix6226_DisposedWorker(sender As Object, e As EventArgs) Handles Me.Disposed
         TickTimer.Stop()
         SupervisorTimer.Stop()
         TickTimer.Dispose()

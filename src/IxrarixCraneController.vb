@@ -1143,7 +1143,7 @@ Partial Public Class IxrarixCraneController
 
 #Region " Shared Access to this object from my sub class only "
 
-  Private Sub Ixrarix6223_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+  Private Sub IxrarixCraneController_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
     TickTimer.Stop()
     ' Control was disposed ... 
     UpdateAsyncWorker.Dispose()
