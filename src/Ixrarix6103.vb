@@ -1085,7 +1085,7 @@ Partial Class Ixrarix6103
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub

@@ -879,7 +879,7 @@ Partial Class Ixrarix6103D
     ''' <summary>
     ''' Runs once per start: it sets device error 1024 (&amp;H400) and stops itself.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(1024UI)
         SupervisorTimer.Stop()
     End Sub

@@ -773,7 +773,7 @@ Friend Class Ixrarix6105S
     ''' <summary>
     ''' Fires only if an update pass has not stopped it within its interval.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceErrorBits.ProcessSupervision)
         SupervisorTimer.Stop()
     End Sub

@@ -221,7 +221,7 @@ Partial Friend Class Ixrarix6106
 
             stpw.Reset()
             stpw.Start()
-            ' If this pass does not stop the timer within 1000 ms, SupervisorTimer_Tick sets
+            ' If this pass does not stop the timer within 1000 ms, SupervisorTimer_Elapsed sets
             ' CommunicationError.
             SupervisorTimer.Interval = 1000
             SupervisorTimer.Start()
@@ -771,7 +771,7 @@ Partial Friend Class Ixrarix6106
     ''' <summary>
     ''' This acts as a one-shot: it fires once per pass that overruns 1000 ms.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' raise the communication error if expired
         Me.SetDeviceError(eErrorBits.CommunicationError)
         SupervisorTimer.Stop()

@@ -968,7 +968,7 @@ Public Class Ixrarix6107
         End If
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(eDeviceErrors.WorkerAsyncUpdateTimeout)
         SupervisorTimer.Stop()
     End Sub
@@ -976,7 +976,7 @@ Public Class Ixrarix6107
     ''' <summary>
     ''' Ends the 5 s hold started by a limit-switch edge.
     ''' </summary>
-    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
+    Private Sub StopSwitchElongationTimer_Elapsed(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
         StopSwitchElongationTimer.Stop()
         StopSwitchElongationFlag = False
     End Sub

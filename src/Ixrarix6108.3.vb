@@ -183,7 +183,7 @@ Partial Public Class Ixrarix6108
     ''' <summary>
     ''' Each start of this timer fires once. It sets error 1024, then stops itself.
     ''' </summary>
-    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(1024)
         SupervisorTimer.Stop()
     End Sub

@@ -583,7 +583,7 @@ Partial Public Class Ixrarix6109
 #Region "Supervisor Timer"
     Private WithEvents SupervisorTimer As New System.Timers.Timer
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' The timer is stopped so error 1024 is set once per cycle.
         SetDeviceError(1024UI)
         SupervisorTimer.Stop()

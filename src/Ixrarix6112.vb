@@ -983,7 +983,7 @@ Partial Public Class Ixrarix6112
     End Sub
 
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(1024UI)
         ' Stopping on the first tick sets error 1024 once per watchdog start.
         SupervisorTimer.Stop()

@@ -1133,7 +1133,7 @@ Public Class Ixrarix6114
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
         Me.SetDeviceError(1024UI)
         SupervisorTimer.Stop()
     End Sub

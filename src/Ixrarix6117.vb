@@ -828,7 +828,7 @@ Public Class Ixrarix6117
 
                 If ActualHysteresis AndAlso Not LastStopSwitchStatus Then
                     ' Keeps StopLimit raised for 5000 ms after the switch trips, even if the
-                    ' switch bit clears on the next poll. StopSwitchElongationTimer_Tick clears
+                    ' switch bit clears on the next poll. StopSwitchElongationTimer_Elapsed clears
                     ' the flag.
                     StopSwitchElongationTimer.Interval = 5000
                     Me.StopSwitchElongationFlag = True
@@ -1143,13 +1143,13 @@ Public Class Ixrarix6117
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' This is a one-shot timer: it flags the timeout once and stops.
         SetDeviceError(eDevErr.SupervisorTimeout)
         SupervisorTimer.Stop()
     End Sub
 
-    Private Sub StopSwitchElongationTimer_Tick(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
+    Private Sub StopSwitchElongationTimer_Elapsed(sender As Object, e As EventArgs) Handles StopSwitchElongationTimer.Elapsed
         StopSwitchElongationTimer.Stop()
         Me.StopSwitchElongationFlag = False
     End Sub

@@ -165,7 +165,7 @@ Public Class Ixrarix6221
         SendStopBitsImmediately()
     End Sub
 
-    Private Sub DeadmanTimer_Tick(sender As Object, e As EventArgs) Handles DeadmanTimer.Elapsed
+    Private Sub DeadmanTimer_Elapsed(sender As Object, e As EventArgs) Handles DeadmanTimer.Elapsed
         Dim ErrorMsg As String = ""
         SetDeviceError(&H2000UI)
         DeadmanTimer.Stop()
@@ -945,7 +945,7 @@ Public Class Ixrarix6221
         CheckBox3.Checked = TickTimer.Enabled
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' Fires only if an update did not finish in time.
         SetDeviceError(&H400UI)
         SupervisorTimer.Stop()

@@ -210,7 +210,7 @@ Public Class Ixrarix6226
             ' Reset the bus time stopwatch and supervisor timer.
             stpw.Reset()
             stpw.Start()
-            ' If the bus update does not finish within 1000 ms, SupervisorTimer_Tick sets device
+            ' If the bus update does not finish within 1000 ms, SupervisorTimer_Elapsed sets device
             ' error &H400.
             SupervisorTimer.Interval = 1000
             SupervisorTimer.Start()
@@ -466,7 +466,7 @@ Public Class Ixrarix6226
 
     End Sub
 
-    Private Sub SupervisorTimer_Tick(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
+    Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         SetDeviceError(&H400)
         SupervisorTimer.Stop()
     End Sub

@@ -197,7 +197,7 @@ Partial Public Class IxrarixCraneController
 #End Region
 
 #Region " Timers"
-  Private Sub DeadmanTimer_Tick(sender As Object, e As System.EventArgs) Handles DeadmanTimer.Elapsed
+  Private Sub DeadmanTimer_Elapsed(sender As Object, e As System.EventArgs) Handles DeadmanTimer.Elapsed
     DeadmanTimer.Stop()
     SetDeviceError(eErrorBits.Timeout)
     Log(eLogLevel.ErrorMessage, "Stopped by dead man timer.")
@@ -205,7 +205,7 @@ Partial Public Class IxrarixCraneController
     SendEmergencyStopBitsImmediately()
   End Sub
 
-  Private Sub SupervisorTimer_Tick(sender As Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
+  Private Sub SupervisorTimer_Elapsed(sender As Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
     SupervisorTimer.Stop()
     'Fehler-Bit für Superviser-Timeout setzen.
     SetDeviceError(eErrorBits.BusFail)
