@@ -584,8 +584,8 @@ Partial Friend Class Ixrarix6103D
             stpw.Start()            '10-03-27
             ' The supervisor timer is re-armed for 1000 ms on every pass and stopped at the end of
             ' UpdateDriveBusAsync.
-            SupervisorTimer.Interval = 1000     '10-03-25 & ASPG-84
-            SupervisorTimer.Start()             '10-03-25 & ASPG-84
+            SupervisorTimer.Interval = 1000     '10-03-25
+            SupervisorTimer.Start()             '10-03-25
             UpdateDriveBusAsync(TmpAction)
         Loop
     End Sub
