@@ -190,8 +190,8 @@ Partial Public Class Ixrarix6108
         ' has read IDFY, RDCF and GSTS. RenmeRix waits for it to clear. A failed IDFY leaves it set.
         SetDeviceError(eErrorBits.DriveNotInitialized)
 
-        ' Panel tick and the one-second watchdog of each bus pass (.3.vb), and the worker and
-        ' stopwatch of the host passes (.2.vb).
+        ' Panel tick and the one-second watchdog of each bus pass (Ixrarix6108.Panel.vb), and the
+        ' worker and stopwatch of the host passes (Ixrarix6108.Bus.vb).
         TickTimer = New Timer
         TickTimer.Interval = 1000
         SupervisorTimer = New System.Timers.Timer
