@@ -880,7 +880,7 @@ Partial Class Ixrarix6103D
     ''' Runs once per start: it sets device error 1024 (&amp;H400) and stops itself.
     ''' </summary>
     Private Sub SupervisorTimer_Elapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupervisorTimer.Elapsed
-        SetDeviceError(1024UI)
+        SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 

@@ -321,7 +321,7 @@ Partial Friend Class Ixrarix6103D
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
         ' Control appearance at startup
-        SetDeviceError(512UI)       '10-04-07
+        SetDeviceError(eErrorBits.DriveNotInitialized)       '10-04-07
         '10-04-07
         Panel1.Location = New Point(0, 0)
         ' Both panels sit at the origin and overlap. The Appearance setter chooses which one
@@ -504,18 +504,18 @@ Partial Friend Class Ixrarix6103D
         ' Bounds are inclusive, so MinPos 0 and MaxPos 500 accept park 500 and flag 501 with error
         ' 2048.
         If mDriveAxis(Index_X).mParkPosition < mDriveAxis(Index_X).mMinPos OrElse mDriveAxis(Index_X).mParkPosition > mDriveAxis(Index_X).mMaxPos Then
-            SetDeviceError(2048UI)
+            SetDeviceError(eErrorBits.InvalidParkPosition)
             Log(2, "Park-Position is outside MinPos-MaxPos range." & vbCrLf)
         End If
         If mDriveAxis(Index_Y).mParkPosition < mDriveAxis(Index_Y).mMinPos OrElse mDriveAxis(Index_Y).mParkPosition > mDriveAxis(Index_Y).mMaxPos Then
-            SetDeviceError(2048UI)
+            SetDeviceError(eErrorBits.InvalidParkPosition)
             Log(2, "Park-Position is outside MinPos-MaxPos range." & vbCrLf)
         End If
         '
         MustUpdateGuiAfterInitialize = True
         Me.Invalidate()
         '
-        If Not mHasCommunicationError Then ClearDeviceError(512UI)
+        If Not mHasCommunicationError Then ClearDeviceError(eErrorBits.DriveNotInitialized)
     End Sub
 
     Public Overrides Sub ClearErrors()  '  Try to fix all possible internal errors (EnableDevice, ClearStatus etc)

@@ -184,7 +184,7 @@ Partial Public Class Ixrarix6108
     ''' Each start of this timer fires once. It sets error 1024, then stops itself.
     ''' </summary>
     Private Sub SupervisorTimer_Elapsed(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
-        SetDeviceError(1024)
+        SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 

@@ -288,7 +288,7 @@ Partial Public Class Ixrarix6109
 
         Catch ex As Exception
             Log(eseverity.severeerror, "Exception from " & ex.Source & ", " & ex.Message)
-            SetDeviceError(4096UI)
+            SetDeviceError(eDeviceError.ProgramError)
         End Try
         ' This is raised even after an exception, so listeners always see the cycle end.
         RaiseEventDriveStatusUpdated(Me)
@@ -585,7 +585,7 @@ Partial Public Class Ixrarix6109
 
     Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' The timer is stopped so error 1024 is set once per cycle.
-        SetDeviceError(1024UI)
+        SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 #End Region

@@ -186,7 +186,7 @@ Partial Public Class Ixrarix6112
         InitializeComponent()
         ' Error 512 stays set from construction until InitializeBusHardwareAsync completes. An
         ' IDFY failure leaves it set.
-        SetDeviceError(512UI)
+        SetDeviceError(eErrorBits.DriveNotInitialized)
 
         '-------------------------------------------------------------------
         'User Interface: Must use the same size and location for all panels
@@ -338,13 +338,13 @@ Partial Public Class Ixrarix6112
         DeviceGetStatus(DeadManAck:=False)
         ' A park position read from the device outside MinPos..MaxPos sets error 2048.
         If mDriveAxis(0).mParkPosition < mDriveAxis(0).mMinPos OrElse mDriveAxis(0).mParkPosition > mDriveAxis(0).mMaxPos Then
-            SetDeviceError(2048UI)
+            SetDeviceError(eErrorBits.InvalidParkPosition)
         End If
 
         Me.MustUpdateGuiAfterInitialize = True
         Me.Invalidate()
 
-        If Not mHasCommunicationError Then ClearDeviceError(512UI)
+        If Not mHasCommunicationError Then ClearDeviceError(eErrorBits.DriveNotInitialized)
 
     End Sub
 
@@ -451,7 +451,7 @@ Partial Public Class Ixrarix6112
 
         Catch ex As Exception
             Log(3, "Exception from " + ex.Source + ", " + ex.Message)
-            SetDeviceError(4096UI)
+            SetDeviceError(eDeviceError.ProgramError)
         End Try
         RaiseEventDriveStatusUpdated(Me)
     End Sub
@@ -984,7 +984,7 @@ Partial Public Class Ixrarix6112
 
 
     Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
-        SetDeviceError(1024UI)
+        SetDeviceError(eDeviceError.InvokeTimeout)
         ' Stopping on the first tick sets error 1024 once per watchdog start.
         SupervisorTimer.Stop()
     End Sub

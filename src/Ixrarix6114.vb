@@ -38,7 +38,7 @@ Public Class Ixrarix6114
         InitializeComponent()
 
         ' Stays set until InitializeBusHardwareAsync finishes its reads.
-        Me.SetDeviceError(512UI)
+        Me.SetDeviceError(eErrorBits.DriveNotInitialized)
 
         ' Both panels share the origin and size, and Appearance shows at most one.
         Panel1.Location = New Point(0, 0)
@@ -304,7 +304,7 @@ Public Class Ixrarix6114
             ' MinPos, MaxPos and the park position come from the config read above. The status
             ' read also uses its feature bits and tolerance, so config must be read before status.
             If mDriveAxis(0).mParkPosition < mDriveAxis(0).mMinPos OrElse mDriveAxis(0).mParkPosition > mDriveAxis(0).mMaxPos Then
-                SetDeviceError(2048UI)
+                SetDeviceError(eErrorBits.InvalidParkPosition)
             End If
 
             ' Seeds the requested set position with the measured one.
@@ -316,7 +316,7 @@ Public Class Ixrarix6114
             Me.Invalidate()
             ' Bit 512, set in the constructor, is cleared only here, after identity, config and
             ' status were read. A failed IDFY leaves it set.
-            If mHasCommunicationError = False Then Me.ClearDeviceError(512UI)
+            If mHasCommunicationError = False Then Me.ClearDeviceError(eErrorBits.DriveNotInitialized)
 
         Else
 
@@ -456,7 +456,7 @@ Public Class Ixrarix6114
         Catch ex As Exception
 
             Log(3, "Exception from " & ex.Source & ", " & ex.Message)
-            Me.SetDeviceError(4096UI)
+            Me.SetDeviceError(eDeviceError.ProgramError)
 
         End Try
 
@@ -1134,7 +1134,7 @@ Public Class Ixrarix6114
     End Sub
 
     Private Sub SupervisorTimer_Elapsed(sender As System.Object, e As System.EventArgs) Handles SupervisorTimer.Elapsed
-        Me.SetDeviceError(1024UI)
+        Me.SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 

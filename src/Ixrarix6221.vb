@@ -111,7 +111,7 @@ Public Class Ixrarix6221
         InitializeComponent()
         ' Marks the device as not yet initialized. Only the end of Initialize clears it, so the
         ' bit stays set if Initialize throws.
-        SetDeviceError(&H200UI)
+        SetDeviceError(eErrorBits.DriveNotInitialized)
         Me.Appearance = eAppearance.Hidden
         CountProcessDataFailsAfterInit = 0
 
@@ -167,7 +167,7 @@ Public Class Ixrarix6221
 
     Private Sub DeadmanTimer_Elapsed(sender As Object, e As EventArgs) Handles DeadmanTimer.Elapsed
         Dim ErrorMsg As String = ""
-        SetDeviceError(&H2000UI)
+        SetDeviceError(eErrorBits.Timeout)
         DeadmanTimer.Stop()
         Log(eEvKlass.eError, "Stopped by dead man timer.")
         SendStopBitsImmediately()
@@ -288,7 +288,7 @@ Public Class Ixrarix6221
 
         BtnCraneHorn.Enabled = False
 
-        ClearDeviceError(&H200UI)
+        ClearDeviceError(eErrorBits.DriveNotInitialized)
     End Sub
 
     Protected Overrides Sub UpdateAxisBasePoints(Mode As RenmeRixlerBase.ePosMode)
@@ -399,10 +399,10 @@ Public Class Ixrarix6221
                     ' Counts failures since the last valid read and saturates at 255. The fourth
                     ' failure in a row sets &H20, which stays set until the device error is cleared.
                     If CountProcessDataFailsAfterInit < 255 Then CountProcessDataFailsAfterInit += CByte(1UI)
-                    If CountProcessDataFailsAfterInit > 3 Then SetDeviceError(&H20UI)
+                    If CountProcessDataFailsAfterInit > 3 Then SetDeviceError(eErrorBits.CommError)
                 End If
             Else
-                SetDeviceError(&H20UI)
+                SetDeviceError(eErrorBits.CommError)
             End If
 
             ' Missing process data overrides whatever action was requested.
@@ -516,7 +516,7 @@ Public Class Ixrarix6221
         Catch ex As Exception
             Log(eEvKlass.eError, "Exception from " & ex.Source & ", " & ex.Message)
             ' The status event below is still raised after an exception.
-            SetDeviceError(4096)
+            SetDeviceError(eErrorBits.NotClassified)
         End Try
         RaiseEventDriveStatusUpdated(Me)
 
@@ -816,7 +816,7 @@ Public Class Ixrarix6221
         ' unless all outputs are 0.
         If Not (BitsRead = BitsToWrite) Then
             ErrMsg = "Web-IO read back outbits are inconsistent."
-            Log(eEvKlass.eError, ErrMsg) : SetDeviceError(&H40000UI)
+            Log(eEvKlass.eError, ErrMsg) : SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
         End If
 
         ' Drive enable requires both input &H800 (DrvEna) and &H20 (Pos anfahren).
@@ -947,7 +947,7 @@ Public Class Ixrarix6221
 
     Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
         ' Fires only if an update did not finish in time.
-        SetDeviceError(&H400UI)
+        SetDeviceError(eErrorBits.BusFail)
         SupervisorTimer.Stop()
         SendStopBitsImmediately()
     End Sub

@@ -415,7 +415,7 @@ Public Class Ixrarix6222
 
         ' Clears the not-initialized error set in the constructor. If any earlier step throws,
         ' &H200 stays set.
-        ClearDeviceError(&H200)
+        ClearDeviceError(eErrorBits.DriveNotInitialized)
 
     End Sub
 
@@ -1219,7 +1219,7 @@ Public Class Ixrarix6222
             ' any non-zero write.
             ErrorText = "Web-IO read back outbits are inconsistent."
             Log(3, ErrorText)
-            SetDeviceError(&H40000)
+            SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
         End If
 
         ' Controls are updated in Paint, not here, because this method also runs on the tasks
@@ -1262,7 +1262,7 @@ Public Class Ixrarix6222
         If PortDataK3_2 <> PortDataK3_1_toWrite Then
             ErrorText = "Web-IO read back outbits are inconsistent."
             Log(3, ErrorText)
-            SetDeviceError(&H40000)
+            SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
         End If
 
 
@@ -1741,7 +1741,7 @@ Public Class Ixrarix6222
         BtnCraneHornRef = BtnCraneHorn
 
         ' Marks the controller as not initialized until Initialize clears &H200.
-        SetDeviceError(&H200)
+        SetDeviceError(eErrorBits.DriveNotInitialized)
 
         Appearance = eAppearance.Hidden
         CountProcessDataFailsAfterInit = 0

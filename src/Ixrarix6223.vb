@@ -125,7 +125,7 @@ Public Class Ixrarix6223
 
         ' &H200 stays set until Initialize completes, so a control whose Initialize never ran or
         ' threw keeps a device error.
-        SetDeviceError(&H200)
+        SetDeviceError(eErrorBits.DriveNotInitialized)
         Me.Appearance = eAppearance.Hidden
         CountProcessDataFailsAfterInit = 0
 
@@ -426,7 +426,7 @@ Public Class Ixrarix6223
         ' The horn button is enabled only while the periodic update runs (CheckBox10).
         BtnCraneHorn.Enabled = False
         ' This clears the error set in the constructor, now that Initialize has completed.
-        ClearDeviceError(&H200)
+        ClearDeviceError(eErrorBits.DriveNotInitialized)
     End Sub
 
     Protected Overrides Sub EstimateCraneFastRunX(IsCollisionCheckingActive As Boolean)
@@ -480,7 +480,7 @@ Public Class Ixrarix6223
             Task.WaitAll(Task1, Task2)
         Catch ex As Exception
             Log(3, "Exception from " & ex.InnerException.Source & ", " & ex.InnerException.Message)
-            SetDeviceError(&H1000)
+            SetDeviceError(eErrorBits.NotClassified)
         End Try
     End Sub
 
@@ -896,7 +896,7 @@ Public Class Ixrarix6223
             If ReadBackBitsK2 <> OutBitsK2 Then
                 ErrorLines = "Web-IO read back outbits are inconsistent."
                 Log(3, ErrorLines)
-                SetDeviceError(&H40000)
+                SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
 
             End If
         End If
@@ -984,7 +984,7 @@ Public Class Ixrarix6223
             If ReadBackBitsK1 <> OutBitsK1 Then
                 ErrorLines = "Web-IO read back outbits are inconsistent."
                 Log(3, ErrorLines)
-                SetDeviceError(&H40000)
+                SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
 
             End If
         End If

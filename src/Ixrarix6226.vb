@@ -240,7 +240,7 @@ Public Class Ixrarix6226
 
         Catch Ex As System.Exception
             Log(3, "Exception from " & Ex.Source & ", " & Ex.Message)
-            SetDeviceError(4096)
+            SetDeviceError(eDeviceError.ProgramError)
         End Try
 
         RaiseEventDriveStatusUpdated(Me)
@@ -321,7 +321,7 @@ Public Class Ixrarix6226
         If (DI <> i) Then
             RetTxt = "Web-IO read back outbits are inconsistent."
             Log(3, RetTxt)
-            SetDeviceError(&H40000)
+            SetDeviceError(eSpecificErrorBits.ErrorWebIODataReadback)
         End If
 
 
@@ -467,7 +467,7 @@ Public Class Ixrarix6226
     End Sub
 
     Private Sub SupervisorTimer_Elapsed(sender As Object, e As EventArgs) Handles SupervisorTimer.Elapsed
-        SetDeviceError(&H400)
+        SetDeviceError(eDeviceError.InvokeTimeout)
         SupervisorTimer.Stop()
     End Sub
 
