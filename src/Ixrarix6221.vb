@@ -374,7 +374,7 @@ Public Class Ixrarix6221
                         CraneAxis(I).LastPosition = mDriveAxis(I).mCurrentPosition
                         ' Jam checks start only once four valid reads have passed since
                         ' Initialize.
-                        If CraneAxis(I).JamStartupInhibitCountDown > 0 Then CraneAxis(I).JamStartupInhibitCountDown -= CByte(1UI)
+                        If CraneAxis(I).JamStartupInhibitCountDown > 0 Then CraneAxis(I).JamStartupInhibitCountDown -= 1
                         mDriveAxis(I).mCurrentPosition = ProcessData.ActualValue(I)
                     Next
                     If DoOnceInitSetPosFromCurrentPos Then
@@ -398,7 +398,7 @@ Public Class Ixrarix6221
                 Else
                     ' Counts failures since the last valid read and saturates at 255. The fourth
                     ' failure in a row sets &H20, which stays set until the device error is cleared.
-                    If CountProcessDataFailsAfterInit < 255 Then CountProcessDataFailsAfterInit += CByte(1UI)
+                    If CountProcessDataFailsAfterInit < 255 Then CountProcessDataFailsAfterInit += 1
                     If CountProcessDataFailsAfterInit > 3 Then SetDeviceError(eErrorBits.CommError)
                 End If
             Else
@@ -602,7 +602,7 @@ Public Class Ixrarix6221
                 If CraneStopCountDown = 0 Then
                     NewCraneState(eCraneState.IdleFinished)
                 Else
-                    If CraneStopCountDown > 0 Then CraneStopCountDown -= CByte(1UI)
+                    If CraneStopCountDown > 0 Then CraneStopCountDown -= 1
                     SetCraneStopBits()
                 End If
 

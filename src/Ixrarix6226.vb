@@ -261,15 +261,7 @@ Public Class Ixrarix6226
 
 
     Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
-        Dim RetTxt As String
-
-        RetTxt = ""
-
         UpdateWebIo()
-
-        If Not RetTxt = "" Then
-            Log(3, RetTxt)
-        End If
     End Sub
 
 
