@@ -24,7 +24,7 @@ Public Class Ixrarix6107
     Private stpw As New Stopwatch
     Private RequestedAction As eDriveAction
     Private TmpAction As eDriveAction
-    Private ReadOnly RequestLock As New Object
+    Private ReadOnly ActionLock As New Object
 
     Public Event OperatorRequest1(data As Integer)
 
@@ -418,7 +418,7 @@ Public Class Ixrarix6107
     Public Overrides Function UpdateDrive(Action As eDriveAction) As Boolean
         If Not CanUpdate Then Return False
 
-        SyncLock RequestLock
+        SyncLock ActionLock
             RequestedAction = Action
             If Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
         End SyncLock
@@ -426,7 +426,7 @@ Public Class Ixrarix6107
     End Function
 
     Private Sub UpdateAsyncWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateAsyncWorker.RunWorkerCompleted
-        SyncLock RequestLock
+        SyncLock ActionLock
             If RequestedAction <> eDriveAction.Idle AndAlso Not UpdateAsyncWorker.IsBusy Then UpdateAsyncWorker.RunWorkerAsync()
         End SyncLock
     End Sub
@@ -436,7 +436,7 @@ Public Class Ixrarix6107
         ' mBusTimeForStatusUpdate and arms SupervisorTimer, which UpdateDriveBusAsync stops after
         ' a cycle without exception.
         Do Until RequestedAction = eDriveAction.Idle
-            SyncLock RequestLock
+            SyncLock ActionLock
                 TmpAction = RequestedAction
                 RequestedAction = eDriveAction.Idle
             End SyncLock
