@@ -414,7 +414,7 @@ Friend Class Ixrarix6105S
             If IxrarixWinch1.MotionState.ActualFrequency > 0 Then
                 If Not IsInLegalMovingRange Then
                     mDriveAxis(0).OperatingStopwatch.Stop()
-                    IxrarixWinch1.StopMove(Errs)
+                    IxrarixWinch1.StopMove(TmpErrs)
                     Log(eLogLevel.eWarning, "Moving stopped, reason: Limit reached.")
                 End If
             End If
