@@ -9,6 +9,8 @@ Partial Friend Class Ixrarix6106
     Private MustUpdateGuiAfterInitialize As Boolean = False
     Private MustUpdateGuiAfterGetStatus As Boolean = False
     Private MustUpdateGuiAfterReadConfig As Boolean = False
+    ' The run mode typed in TextBox3, copied on the UI thread: DeviceMotorRun also runs on the worker.
+    Private mRunModeText As String = "10"
     Private LastGstsAnswer As String
     Private LastRdcfAnswer As String
     Private mSetupDirection As Byte
@@ -404,7 +406,7 @@ Partial Friend Class Ixrarix6106
         ' Non-numeric entries, and values above 255, fall back to 10. The result is then clamped
         ' to 4..10; "25" sends 10 and "2" sends 4. It is sent as two hex digits, so 10 becomes
         ' "0A".
-        If Byte.TryParse(TextBox3.Text, ModeByte) = False Then ModeByte = 10
+        If Byte.TryParse(mRunModeText, ModeByte) = False Then ModeByte = 10
         If ModeByte > 10 Then ModeByte = 10
         If ModeByte < 4 Then ModeByte = 4
         mDriveAxis(0).OperatingStopwatch.Start()
@@ -619,6 +621,10 @@ Partial Friend Class Ixrarix6106
             If p < mDriveAxis(0).mMinPos Then p = mDriveAxis(0).mMinPos
             mDriveAxis(0).SetPosition = p
         End If
+    End Sub
+
+    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
+        mRunModeText = TextBox3.Text
     End Sub
 
     Private Sub TextBox14_TextChanged(sender As Object, e As EventArgs) Handles TextBox14.TextChanged
