@@ -78,11 +78,14 @@ Public Class IxrarixTcpRemoteCmd
             End If
         End If
         TcpClient = New TcpClient
-        ' Wait returns False after 2000 ms without cancelling the connect. The stream is taken
-        ' only when the connect finished in time.
-        If TcpClient.ConnectAsync(IpV4, Port).Wait(2000) Then
-            TcpStream = TcpClient.GetStream()
-        End If
+        ' Wait returns False after 2000 ms without cancelling the connect, and throws when the
+        ' connection is refused. The stream is taken only when the connect finished in time.
+        Try
+            If TcpClient.ConnectAsync(IpV4, Port).Wait(2000) Then
+                TcpStream = TcpClient.GetStream()
+            End If
+        Catch ex As AggregateException
+        End Try
 
         If Not TcpClient.Connected Then
             errs = "TCPO2 TCP not connected to " & IpV4 & ". Port already open?"

@@ -19,17 +19,20 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub AnUnknownModelIsLoggedOnceAndTheRestStarts()
-        Using h As New TestHost(False, "TILT1", "CRANE1POS")
+    Public Sub AnUnknownModelOrARefusedConnectionIsLoggedOnceAndTheRestStarts()
+        Using h As New TestHost(False, "TILT1", "ROT1", "CRANE1POS")
             Dim FileName As String = h.Setup.FacilityPathName & ".xml"
             Dim Doc As New XmlDocument
             Doc.Load(FileName)
             Doc.SelectSingleNode("//IxrarixDriveDeclaration[Name='CRANE1POS']/Model").InnerText = "IXRARIX9999"
+            ' An address that answers ping but where nothing listens on port 8000.
+            Doc.SelectSingleNode("//IxrarixDriveDeclaration[Name='TILT1']/IpAddress").InnerText = TestHost.Net & ".250"
             Doc.Save(FileName)
             h.Start()
             Assert.Single(h.Log.Where(Function(l) l.Contains("Unknown drive controller model, check XML: IXRARIX9999")))
-            Assert.Contains("Total DriveControllers declared: 2, Initialized: 1", h.LogText())
-            Assert.NotNull(h.Device("TILT1"))
+            Assert.Single(h.Log.Where(Function(l) l.Contains("TCPO2 TCP not connected to " & TestHost.Net & ".250")))
+            Assert.Contains("Total DriveControllers declared: 3, Initialized: 1", h.LogText())
+            Assert.NotNull(h.Device("ROT1"))
         End Using
     End Sub
 
