@@ -976,9 +976,7 @@ Public Class RenmeRix
             Next
             Me.ProcessDataCrane3.TimeStamp = Now()
             Me.ProcessDataCrane3.SourceDeviceName = Sender.Name
-            ' For crane 3 only the communication error decides validity. DeviceErrorBits are not
-            ' considered here, unlike cranes 1 and 2.
-            Invalid = Sender.HasCommunicationError
+            Invalid = (Sender.DeviceErrorBits > 0) Or Sender.HasCommunicationError
             Me.ProcessDataCrane3.IsValid = (Not Invalid)
         End If
 
