@@ -134,7 +134,8 @@ Partial Public Class Ixrarix6108
                 End If
             End If
         Else
-            ' After a failed identification the control stays disabled. ClearErrors retries IDFY.
+            ' After a failed identification the control stays disabled until ClearErrors identifies
+            ' it again.
             mHasCommunicationError = True
             mEnabled = False
             Log(eLogType.Warning, errmsg)
@@ -299,8 +300,6 @@ Partial Public Class Ixrarix6108
 
         'Try Re-Identification if communication error occured during initialize
         If mHasCommunicationError Then
-            ' Only the arrival of an answer is checked here. Model, axis count and limits are not
-            ' read again.
             mComInterface.RemoteCmd("#" & mBusAddress & "IDFY" & vbLf, ans, errmsg)
             If errmsg = "" Then
                 mHasCommunicationError = False
@@ -308,6 +307,18 @@ Partial Public Class Ixrarix6108
                 Log(eLogType.Warning, errmsg)
                 Exit Sub
             End If
+        End If
+
+        ' An identification that failed at start (no axis count yet) is run again as Initialize
+        ' runs it: model, axis count, config and status, then bit 512 is cleared.
+        If NumAxes = 0 Then
+            mEnabled = True
+            mErrorBits = eErrorBits.DriveNotInitialized
+            Try
+                InitializeBusHardwareAsync()
+            Catch ex As Exception
+                Log(eLogType.Error, ex.Message & vbCrLf)
+            End Try
         End If
 
         DeviceClearStatus()

@@ -37,6 +37,18 @@ Public Class PanTilt6108Tests
                 Device1.Stop()
             End Try
         End Using
+        ' Silent at start: left out and disabled; once it answers, Clear errors identifies it.
+        Using h As New TestHost(False, "PAN1")
+            h.Devices.SetSilent(Ip, "01", True)
+            h.Start()
+            Assert.Null(h.Device("PAN1"))
+            Dim c As RenmeRixler = h.Rix.DriveControllersPreliminary.Single()
+            h.Devices.SetSilent(Ip, "01", False)
+            c.ClearErrors()
+            Assert.Equal(0UL, c.DeviceErrorBits)
+            Assert.True(c.Enabled)
+            Assert.Equal({-1000, 1000}, {c.DriveAxis(1).MinPos, c.DriveAxis(1).MaxPos})
+        End Using
     End Sub
 
     <Fact>
