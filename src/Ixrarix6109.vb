@@ -41,8 +41,9 @@ Partial Public Class Ixrarix6109
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' Short.Parse throws on non-numeric text or on values outside -32768 to 32767.
-        DeviceSetPositions(Short.Parse(TextBox1.Text), Short.Parse(TextBox2.Text))
+        ' Nothing is sent unless both boxes hold a number from -32768 to 32767.
+        Dim p1, p2 As Short
+        If Short.TryParse(TextBox1.Text, p1) AndAlso Short.TryParse(TextBox2.Text, p2) Then DeviceSetPositions(p1, p2)
         MustUpdateGuiAfterGetStatus = True
     End Sub
 

@@ -168,6 +168,10 @@ Public Class TcpDrivesBTests
             Assert.Contains("LIFT1: ERR:PARM", h.LogText())
             l.Button7.PerformClick()
             Assert.Equal(0UI, l.DeviceErrorBits)
+            ' A box without a number sends nothing.
+            l.TextBox1.Text = "abc"
+            l.Button2.PerformClick()
+            Assert.Equal(0UI, l.DeviceErrorBits)
         End Using
     End Sub
 
